@@ -1,0 +1,56 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnJKShiken1 As System.Windows.Forms.Button
+    Friend WithEvents lblJKShiken As System.Windows.Forms.Label
+    Friend WithEvents lblJKKatei As System.Windows.Forms.Label
+    Friend WithEvents cmbJKShobunrui As System.Windows.Forms.ComboBox
+    Friend WithEvents lblJKShobunrui As System.Windows.Forms.Label
+    Friend WithEvents cmbJKChubunrui As System.Windows.Forms.ComboBox
+    Friend WithEvents lblJKChubunrui As System.Windows.Forms.Label
+    Friend WithEvents lblJKDaibunrui As System.Windows.Forms.Label
+    Friend WithEvents btnJKNendoAllOn As System.Windows.Forms.Button
+    Friend WithEvents btnJKNendoAllOff As System.Windows.Forms.Button
+    Friend WithEvents btnJKNendoExec As System.Windows.Forms.Button
+    Friend WithEvents chkJKNendo2005 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo2004 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo2003 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo2002 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo2001 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo2000 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo1999 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo1998 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo1997 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo1996 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo1987 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo1988 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo1989 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo1990 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo1991 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo1992 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo1993 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo1994 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJKNendo1995 As System.Windows.Forms.CheckBox
+    Friend WithEvents btnJKMondaiNaiyoExec As System.Windows.Forms.Button
+    Friend WithEvents grdResult As System.Windows.Forms.DataGrid
+    Friend WithEvents grdWel As System.Windows.Forms.DataGrid
+    Friend WithEvents splLeftMid As System.Windows.Forms.Splitter
+    Friend WithEvents lblRecords As System.Windows.Forms.Label
+    Friend WithEvents lblPerRecords As System.Windows.Forms.Label
+    Friend WithEvents btnMoveLast As System.Windows.Forms.Button
+    Friend WithEvents btnMoveNext As System.Windows.Forms.Button
+    Friend WithEvents btnMovePrev As System.Windows.Forms.Button
+    Friend WithEvents MenuTHistoryImp As System.Windows.Forms.MenuItem
+    Friend WithEvents btnWelClear As System.Windows.Forms.Button
+    Friend WithEvents MenuEPreview As System.Windows.Forms.MenuItem
+    Friend WithEvents ContextMenu_Wel As System.Windows.Forms.ContextMenu
+    Friend WithEvents conMenuWel_TrayDel As System.Windows.Forms.MenuItem
+    Friend WithEvents conMenuWel_PDF As System.Windows.Forms.MenuItem
+    Friend WithEvents conMenuWel_Text As System.Windows.Forms.MenuItem
+    Friend WithEvents conMenuWel_WpTan As System.Windows.Forms.MenuItem
+    Friend WithEvents conMenuWel_WpAll As System.Windows.Forms.MenuItem
+    Friend WithEvents btnShowText As System.Windows.Forms.Button
+    Friend WithEvents btnShowWpApp As System.Windows.Forms.Button
+    Friend WithEvents btnShowWpAppAll As System.Windows.Forms.Button
+    Friend WithEvents btnShowPDF As System.Windows.Forms.Button
+End Class
