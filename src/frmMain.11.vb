@@ -33,7 +33,8 @@ Partial Public Class frmMain
 
         On Error GoTo Exception
 
-        ' A negative row number takes the Else branch, which clears the preview and disables every
+        ' A row number outside the rows (negative, or 0 on an empty grid, which is what Mono's
+        ' DataGrid reports) takes the Else branch, which clears the preview and disables every
         ' file button and menu item.
         iRow = grdData.CurrentCell.RowNumber
 
@@ -46,7 +47,7 @@ Partial Public Class frmMain
         pv_grdPrevDataBef = grdData
         pv_iPrevRowBef = iRow
 
-        If 0 <= iRow Then
+        If 0 <= iRow And iRow < GetRecordsCount(grdData) Then
             ' 問題番号の取得
             Call GetFileID(grdData, iRow, strID, strMondai, strFile)
 
