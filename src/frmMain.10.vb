@@ -428,7 +428,7 @@ Partial Public Class frmMain
 
 	End Sub
 
-	Private Sub btnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub btnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUp.Click
 		ActiveControl = txtDummy
 		Application.DoEvents()
 
@@ -463,7 +463,7 @@ Partial Public Class frmMain
 
 	End Sub
 
-	Private Sub btnDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub btnDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDown.Click
 		ActiveControl = txtDummy
 		Application.DoEvents()
 
@@ -497,7 +497,7 @@ Partial Public Class frmMain
 		End Try
 	End Sub
 
-	Private Sub btnMakeTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub btnMakeTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMakeTest.Click
 		PlaySound("Type.wav")
 		OpenMakeTest()
 	End Sub

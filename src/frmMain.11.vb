@@ -213,7 +213,7 @@ Exception:
 	'*
 	'* 備考      :
 	'********************************************************************************************************
-	Private Sub txtMemo_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub txtMemo_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMemo.LostFocus
         Dim dtGrid1, dtGrid2 As DataTable
         Dim i, iRow As Integer
 		Dim cnDB As New OleDbConnection
@@ -322,7 +322,7 @@ Exception:
 	'*
 	'* 備考      :
 	'********************************************************************************************************
-	Private Sub txtKaniHyouji_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub txtKaniHyouji_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtKaniHyouji.LostFocus
         Dim iRow As Integer
 		Dim cnDB As New OleDbConnection
 		Dim cmdDB As OleDbCommand
@@ -449,7 +449,7 @@ Exception:
         MessageBox.Show("frmMain:txtBikou_LostFocus：" & Err.Number & Chr(13) & Chr(10) & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 	End Sub
 		
-	Private Sub txtKaniHyouji_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub txtKaniHyouji_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtKaniHyouji.DoubleClick
 		MenuEMaxMin.PerformClick()
 	End Sub
 	

@@ -181,7 +181,7 @@ Partial Public Class frmMain
         End Try
     End Function
 
-    Private Sub TabCtrKensakuJoken_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TabCtrKensakuJoken_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabCtrKensakuJoken.Click
 
         ActiveControl = txtDummy 'コントロールからフォーカスをはずす
         Application.DoEvents()

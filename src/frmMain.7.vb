@@ -103,6 +103,8 @@ Partial Public Class frmMain
             Catch ex As Exception
             End Try
             Call UpdateTestLogIndex(stypHistory, sName1, strRet)
+            'ソートさせるため、タイマーで履歴ツリーを作り直す
+            Timer1.Enabled = True
         Catch ex As Exception
             MessageBox.Show("frmMain:tvHistory_AfterLabelEdit：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -232,10 +234,10 @@ Partial Public Class frmMain
         End Try
 
     End Sub
-    Private Sub conMenuTrVw_Kakunou_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub conMenuTrVw_Kakunou_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuTrVw_Kakunou.Click
         SetTestTrayFromHistory(False)
     End Sub
-    Private Sub conMenuTrVw_DeleteNode_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub conMenuTrVw_DeleteNode_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuTrVw_DeleteNode.Click
 
         Dim tvn() As TreeNode
         Dim numTvn, k As Integer
@@ -349,7 +351,7 @@ Partial Public Class frmMain
             MessageBox.Show("frmMain:conMenuTrVw_DeleteNode_Click：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
-    Private Sub conMenuTrVw_NameChg_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub conMenuTrVw_NameChg_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuTrVw_NameChg.Click
         Try
             Dim iLevel As Integer
             iLevel = GetNodeLevel(CStr(pv_sTvFullPath))

@@ -274,7 +274,7 @@ Partial Public Class frmMain
         Cursor.Current = myCsr
     End Sub
 
-    Private Sub btnClearJoken_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnClearJoken_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClearJoken.Click
         Call PlaySound("Click4.wav")
         Call ClearJoken()
     End Sub
@@ -393,7 +393,7 @@ Partial Public Class frmMain
             MessageBox.Show("frmMain:grdResultActive：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
-    Private Sub btnMoveFirst_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnMoveFirst_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMoveFirst.Click
         Me.ActiveControl = txtDummy
         Application.DoEvents()
         Dim i As Integer

@@ -324,7 +324,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub btnPutTray_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPutTray_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPutTray.Click
 
         PlaySound("Click4.wav")
 
@@ -340,7 +340,7 @@ Partial Public Class frmMain
     '
     '  備考:
     '/*==========================================================================*/
-    Private Sub btnAllChecked_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnAllChecked_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAllChecked.Click
 
         PlaySound("Click4.wav")
 
@@ -356,7 +356,7 @@ Partial Public Class frmMain
     '
     '  備考:
     '/*==========================================================================*/
-    Private Sub btnAllUnChecked_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnAllUnChecked_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAllUnChecked.Click
 
         PlaySound("Click4.wav")
 
