@@ -61,7 +61,7 @@ Partial Public Class frmMain
                 End If
             ElseIf bOpen Then
                 If sKind = "SOUND" Then
-                    Call New Media.SoundPlayer(sFileName).Play()
+                    Process.Start(New ProcessStartInfo("aplay", "-q """ & sFileName & """") With {.UseShellExecute = False, .RedirectStandardError = True})
                 Else
                     Process.Start(sFileName)
                 End If

@@ -95,11 +95,11 @@ Module mdlCommon
         End With
     End Sub
 
-    '効果音 (プログラムの Sound フォルダ)。鳴らなくても処理は続ける
+    '効果音 (プログラムの Sound フォルダ) を aplay で鳴らす。待たず、鳴らなくても処理は続ける
     Public Sub PlaySound(ByVal sName As String)
         Try
             Dim sFile As String = IO.Path.Combine(AppPath, "Sound", sName)
-            If IO.File.Exists(sFile) Then Call New Media.SoundPlayer(sFile).Play()
+            If IO.File.Exists(sFile) Then Process.Start(New ProcessStartInfo("aplay", "-q """ & sFile & """") With {.UseShellExecute = False, .RedirectStandardError = True})
         Catch ex As Exception
         End Try
     End Sub

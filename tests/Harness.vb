@@ -84,8 +84,13 @@ Public Module Harness
                     If DialogPath Is Nothing Then
                         f.DialogResult = DialogResult.Cancel
                     Else
-                        If TypeOf dlg Is FolderBrowserDialog Then dlg.SelectedPath = DialogPath Else dlg.FileName = DialogPath
-                        f.DialogResult = DialogResult.OK
+                        If TypeOf dlg Is FolderBrowserDialog Then
+                            dlg.SelectedPath = DialogPath
+                            f.DialogResult = DialogResult.OK
+                        Else
+                            Field(dlg, "fileNameComboBox").Text = DialogPath
+                            Field(dlg, "openSaveButton").PerformClick()
+                        End If
                     End If
                 Case "frmMakeTestWiz"
                     If WizardName Is Nothing Then
