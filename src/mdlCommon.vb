@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports System.Data.OleDb
 
-Module mdlCommon
+Public Module mdlCommon
 
 #Region "型定義"
     '科目の設定 (設定ファイル CT2007Z1.ini)

@@ -1,0 +1,112 @@
+Imports CT2007Z1
+
+Public Class DocumentHistoryToolTests
+    <Fact>
+    Public Sub Documents_WordAllSingleAnswersExplanationAndFiles()
+        Run(Sub(frm)
+                Assert.True(frm.btnShowPDF.Enabled And frm.btnShowWpAppAll.Enabled And frm.MenuEEditExp.Enabled)
+                frm.MenuEEditDoc.PerformClick()
+                Dim s As String = WpStubs.WpApplication.LastText
+                Assert.True(s.IndexOf("第1問 問1") < s.IndexOf("第1問 問2") And s.Contains("【問題】"))
+                Assert.DoesNotContain("【解答】", s)
+                frm.MenuEEditAns.PerformClick()
+                s = WpStubs.WpApplication.LastText
+                Assert.True(s.Contains("正解 2") And s.Contains("正解 3"))
+                Assert.DoesNotContain("【解説】", s)
+                frm.MenuEEditExp.PerformClick()
+                Assert.Contains("【解説】", WpStubs.WpApplication.LastText)
+                Assert.DoesNotContain("正解 3", WpStubs.WpApplication.LastText)
+                frm.MenuEEditDocTan.PerformClick()
+                Assert.Equal(IO.File.ReadAllText(IO.Path.Combine(Sample, "WORD", "H", "0711", "0711H11.doc")), WpStubs.WpApplication.LastText)
+                frm.grdResult.CurrentRowIndex = 2
+                Assert.False(frm.btnShowPDF.Enabled Or frm.btnShowText.Enabled Or frm.btnShowWpAppAll.Enabled)
+                CallPrivate(frm, "OpenFileTXT", frm.grdResult, True)
+                Assert.StartsWith("指定されたファイルは存在しません", Messages.Last())
+            End Sub, TrayPreviewTests.Data)
+    End Sub
+
+    <Fact>
+    Public Sub Documents_IchitaroAllProblems()
+        Run(Sub(frm)
+                frm.MenuEEditDoc.PerformClick()
+                Dim s As String = WpStubs.WpApplication.LastText
+                Assert.True(s.IndexOf("第1問 問1") < s.IndexOf("第1問 問2") And s.StartsWith("0711H10"))
+                Assert.DoesNotContain("【解答】", s)
+            End Sub, TrayPreviewTests.Data.Replace("sWpApp=Word", "sWpApp=Ichitaro"))
+    End Sub
+
+    <Fact>
+    Public Sub MakeTest_RefusalsCancelAndNewEntry()
+        Run(Sub(frm)
+                frm.btnMakeTest.PerformClick()
+                Assert.Equal("作成する問題をテストトレイに追加してください", Messages.Last())
+                ClickCell(frm, frm.grdResult, 0, 0)
+                ClickCell(frm, frm.grdResult, 1, 0)
+                frm.btnPutTray.PerformClick()
+                frm.btnMakeTest.PerformClick()
+                Assert.Equal(4, GetDataTable("SELECT * FROM TestLogIndex").Rows.Count)
+                WizardName = "小テスト"
+                frm.MenuTMakeTest.PerformClick()
+                Assert.Equal(2, GetDataTable("SELECT * FROM TestLogIndex WHERE SetName='小テスト' AND TestID=4").Rows.Count)
+                Assert.Equal("小テスト", frm.tvHistory.Nodes(2).Nodes(0).Text)
+                Assert.True(WpStubs.WpApplication.LastText.IndexOf("第1問 問1") < WpStubs.WpApplication.LastText.IndexOf("第1問 問2"))
+                frm.btnAllChecked.PerformClick()
+                frm.btnPutTray.PerformClick()
+                frm.btnMakeTest.PerformClick()
+                Assert.Equal("１度にテスト作成できるのは２０までです", Messages.Last())
+            End Sub, TrayPreviewTests.Data)
+    End Sub
+
+    <Fact>
+    Public Sub History_DeleteTrayExportImport()
+        Run(Sub(frm)
+                Dim sFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "ct2007z1-history.xml")
+                IO.File.Delete(sFile)
+                DialogPath = sFile
+                frm.btnExpHistry.PerformClick()
+                Dim nodeSet As TreeNode = frm.tvHistory.Nodes(0).Nodes(0)
+                frm.tvHistory.ExpandAll()
+                CallPrivate(frm, "tvHistory_MouseDown", frm.tvHistory, New MouseEventArgs(MouseButtons.Right, 1, nodeSet.Bounds.X + 2, nodeSet.Bounds.Y + 2, 0))
+                frm.conMenuTrVw_Kakunou.PerformClick()
+                Assert.Equal(2, Table(frm.grdWel).Rows.Count)
+                Assert.Equal("元寇", Table(frm.grdWel).Rows(0)(5))
+                frm.conMenuTrVw_Kakunou.PerformClick()
+                Assert.Equal(2, Table(frm.grdWel).Rows.Count)
+                frm.conMenuTrVw_DeleteNode.PerformClick()
+                Assert.Equal(2, GetDataTable("SELECT * FROM TestLogIndex").Rows.Count)
+                Dim nodeDate As TreeNode = frm.tvHistory.Nodes(0)
+                CallPrivate(frm, "tvHistory_MouseDown", frm.tvHistory, New MouseEventArgs(MouseButtons.Right, 1, nodeDate.Bounds.X + 2, nodeDate.Bounds.Y + 2, 0))
+                frm.conMenuTrVw_DeleteNode.PerformClick()
+                Assert.Equal(1, GetDataTable("SELECT * FROM TestLogIndex").Rows.Count)
+                frm.btnInpHistry.PerformClick()
+                Assert.Equal(4, GetDataTable("SELECT * FROM TestLogIndex").Rows.Count)
+                frm.MenuTHistoryImp.PerformClick()
+                Assert.Equal(4, GetDataTable("SELECT * FROM TestLogIndex").Rows.Count)
+                Assert.Equal(2, frm.tvHistory.Nodes.Count)
+            End Sub, TrayPreviewTests.Data)
+    End Sub
+
+    <Fact>
+    Public Sub Tools_InstallOptionHelpVersionExit()
+        Run(Sub(frm)
+                DialogPath = IO.Path.Combine(Bin, "Help")
+                frm.MenuTInstData.PerformClick()
+                Assert.Equal("選択したフォルダに問題データがありません", Messages.Last())
+                DialogPath = Sample
+                frm.MenuTInstData.PerformClick()
+                Assert.True(IO.File.Exists(IO.Path.Combine(Bin, "Data", "WORD", "H", "0711", "0711H11.doc")))
+                Assert.Contains("sDataDir=" & IO.Path.Combine(Bin, "Data"), IO.File.ReadAllText(IO.Path.Combine(Bin, "CT2007Z1.ini")))
+                ClickCell(frm, frm.grdResult, 1, 0)
+                Assert.True(CBool(Table(frm.grdResult).Rows(1)(0)))
+                Answer = DialogResult.No
+                frm.MenuTOption.PerformClick()
+                Assert.Contains("sWpApp=Ichitaro", IO.File.ReadAllText(IO.Path.Combine(Bin, "CT2007Z1.ini")))
+                frm.MenuEEditDoc.PerformClick()
+                Assert.Contains(Application.OpenForms.Cast(Of Form), Function(f) f.Text = "JxwApplication")
+                frm.MenuHVersion.PerformClick()
+                Assert.Equal("センターTen2007科目" & vbCrLf & "バージョン 1.0.0.0", Messages.Last())
+                frm.MenuExit.PerformClick()
+                Assert.True(frm.IsDisposed Or Not frm.Visible)
+            End Sub)
+    End Sub
+End Class
