@@ -60,11 +60,7 @@ Partial Public Class frmMain
                     & "ファイル名：" & sFileName, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, "エラー")
                 End If
             ElseIf bOpen Then
-                If sKind = "SOUND" Then
-                    Process.Start(New ProcessStartInfo("aplay", "-q """ & sFileName & """") With {.UseShellExecute = False, .RedirectStandardError = True})
-                Else
-                    Process.Start(sFileName)
-                End If
+                OpenFile(sFileName, IIf(sKind = "SOUND", "aplay", "xdg-open"))
             End If
 
         Catch ex As System.Exception

@@ -19,12 +19,12 @@ Partial Public Class frmMain
 
     Private Sub MenuFOpenPDF_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFOpenPDF.Click
         Dim sFile As String = SelectOpenFile("PDF (*.pdf)|*.pdf")
-        If sFile <> "" Then Process.Start(sFile)
+        If sFile <> "" Then OpenFile(sFile)
     End Sub
 
     Private Sub MenuFOpenText_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFOpenText.Click
         Dim sFile As String = SelectOpenFile("テキスト (*.txt)|*.txt")
-        If sFile <> "" Then Process.Start(sFile)
+        If sFile <> "" Then OpenFile(sFile)
     End Sub
 
     Private Sub MenuFOpenWord_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFOpenWord.Click, MenuFOpenIchitaro.Click
@@ -52,7 +52,7 @@ Partial Public Class frmMain
         If pb_typSubject.sDataDir = "" Then
             MsgBox("問題データがインストールされていません", MsgBoxStyle.Exclamation, "エラー")
         Else
-            Process.Start(pb_typSubject.sDataDir)
+            OpenFile(pb_typSubject.sDataDir)
         End If
     End Sub
 
@@ -253,11 +253,11 @@ Partial Public Class frmMain
 
     Private Sub MenuHAtFirst_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuHAtFirst.Click, MenuHTut.Click, MenuHPDFManual.Click
         If sender Is MenuHAtFirst Then
-            Process.Start(IO.Path.Combine(AppPath, "Help", "はじめに.txt"))
+            OpenFile(IO.Path.Combine(AppPath, "Help", "はじめに.txt"))
         ElseIf sender Is MenuHTut Then
-            Process.Start(IO.Path.Combine(AppPath, "Help", "操作方法.txt"))
+            OpenFile(IO.Path.Combine(AppPath, "Help", "操作方法.txt"))
         Else
-            Process.Start(IO.Path.Combine(AppPath, "Help", "manual.pdf"))
+            OpenFile(IO.Path.Combine(AppPath, "Help", "manual.pdf"))
         End If
     End Sub
 

@@ -103,6 +103,15 @@ Public Module mdlCommon
         Catch ex As Exception
         End Try
     End Sub
+
+    'ファイルを開くコマンド (既定は xdg-open、音は aplay) に渡す。待たずに戻る
+    Public Sub OpenFile(ByVal sFile As String, Optional ByVal sCommand As String = "xdg-open")
+        Try
+            Process.Start(New ProcessStartInfo(sCommand, """" & sFile & """") With {.UseShellExecute = False, .RedirectStandardError = True})
+        Catch ex As Exception
+            MessageBox.Show("mdlCommon:OpenFile：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
 #End Region
 
 #Region "データベース"

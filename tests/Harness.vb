@@ -44,7 +44,7 @@ Public Module Harness
     End Sub
 
     Private Sub Start()
-        ' Process.Start で開くファイルは xdg-open に渡るので、記録するだけの xdg-open を先に置く
+        ' 開くファイルは xdg-open に渡るので、記録するだけの xdg-open を PATH の先に置く
         Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "ct2007z1-bin")
         IO.Directory.CreateDirectory(sDir)
         IO.File.WriteAllText(IO.Path.Combine(sDir, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> " & OpenLog & vbLf)
@@ -102,6 +102,15 @@ Public Module Harness
             End Select
         Next
     End Sub
+
+    ' xdg-open に渡ったファイル (n 件になるまで待つ)
+    Public Function Opened(ByVal n As Integer) As String()
+        For i As Integer = 1 To 100
+            If IO.File.Exists(OpenLog) AndAlso IO.File.ReadAllLines(OpenLog).Length >= n Then Exit For
+            Thread.Sleep(50)
+        Next
+        Return If(IO.File.Exists(OpenLog), IO.File.ReadAllLines(OpenLog), New String() {})
+    End Function
 
     ' frmMain の Private なメンバーを呼ぶ
     Public Function CallPrivate(ByVal o As Object, ByVal sName As String, ParamArray args() As Object) As Object
