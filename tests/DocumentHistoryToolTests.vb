@@ -22,7 +22,7 @@ Public Class DocumentHistoryToolTests
                 frm.MenuEEditText.PerformClick()
                 frm.MenuEEditInfo.PerformClick()
                 Dim sData As String = IO.Path.Combine(Sample, "{0}", "H", "0711", "0711H11{1}")
-                Assert.Equal({String.Format(sData, "PDF", ".pdf"), String.Format(sData, "TEXT", ".txt"), String.Format(sData, "INFO", ".txt")}, Opened(3))
+                Assert.Equal({String.Format(sData, "INFO", ".txt"), String.Format(sData, "PDF", ".pdf"), String.Format(sData, "TEXT", ".txt")}, Opened(3))
                 frm.grdResult.CurrentRowIndex = 2
                 Assert.False(frm.btnShowPDF.Enabled Or frm.btnShowText.Enabled Or frm.btnShowWpAppAll.Enabled)
                 CallPrivate(frm, "OpenFileTXT", frm.grdResult, True)
@@ -112,7 +112,7 @@ Public Class DocumentHistoryToolTests
                 frm.MenuHAtFirst.PerformClick()
                 frm.MenuHTut.PerformClick()
                 frm.MenuHPDFManual.PerformClick()
-                Assert.Equal({"はじめに.txt", "操作方法.txt", "manual.pdf"}, Opened(3).Select(Function(f) IO.Path.GetFileName(f)))
+                Assert.Equal({"manual.pdf", "はじめに.txt", "操作方法.txt"}, Opened(3).Select(Function(f) IO.Path.GetFileName(f)))
                 Assert.True(Opened(3).All(Function(f) IO.File.Exists(f)))
                 frm.MenuHVersion.PerformClick()
                 Assert.Equal("センターTen2007科目" & vbCrLf & "バージョン 1.0.0.0", Messages.Last())

@@ -103,13 +103,13 @@ Public Module Harness
         Next
     End Sub
 
-    ' xdg-open に渡ったファイル (n 件になるまで待つ)
+    ' xdg-open に渡ったファイル (n 件になるまで待つ。順不同なので並べ替える)
     Public Function Opened(ByVal n As Integer) As String()
         For i As Integer = 1 To 100
             If IO.File.Exists(OpenLog) AndAlso IO.File.ReadAllLines(OpenLog).Length >= n Then Exit For
             Thread.Sleep(50)
         Next
-        Return If(IO.File.Exists(OpenLog), IO.File.ReadAllLines(OpenLog), New String() {})
+        Return If(IO.File.Exists(OpenLog), IO.File.ReadAllLines(OpenLog), New String() {}).OrderBy(Function(f) f, StringComparer.Ordinal).ToArray()
     End Function
 
     ' frmMain の Private なメンバーを呼ぶ
