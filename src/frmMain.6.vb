@@ -707,6 +707,8 @@ Partial Public Class frmMain
                         If CheckDoubleBooking(stHistoryIndex.sFileID, stHistoryIndex.sMondaiID) Then
                             'まだ選択されていない
 
+                            '空のトレイへの最初の追加は結び付けを外して行う (SetTestTrayFromResult と同じ)
+                            If dtNew.Rows.Count = 0 Then grdWel.SetDataBinding(Nothing, "")
                             dtNew.Rows.Add(New Object() {True _
                             , stHistoryIndex.sNyushiInfo _
                             , stHistoryIndex.sMondai _
@@ -722,6 +724,7 @@ Partial Public Class frmMain
                             , stHistoryIndex.sDaimonNo _
                             , stHistoryIndex.sNendoCode _
                             , stHistoryIndex.sFindItems})
+                            If grdWel.DataSource Is Nothing Then grdWel.SetDataBinding(dsNew, "t_Wel")
 
                         Else
                             'すでに選択されている
@@ -757,6 +760,8 @@ Partial Public Class frmMain
                     If CheckDoubleBooking(stHistoryIndex.sFileID, stHistoryIndex.sMondaiID) Then
                         'まだ選択されていない
 
+                        '空のトレイへの最初の追加は結び付けを外して行う (SetTestTrayFromResult と同じ)
+                        If dtNew.Rows.Count = 0 Then grdWel.SetDataBinding(Nothing, "")
                         dtNew.Rows.Add(New Object() {True _
                         , stHistoryIndex.sNyushiInfo _
                         , stHistoryIndex.sMondai _
@@ -772,6 +777,7 @@ Partial Public Class frmMain
                         , stHistoryIndex.sDaimonNo _
                         , stHistoryIndex.sNendoCode _
                         , stHistoryIndex.sFindItems})
+                        If grdWel.DataSource Is Nothing Then grdWel.SetDataBinding(dsNew, "t_Wel")
 
                     Else
                         'すでに選択されている

@@ -738,6 +738,9 @@ Partial Public Class frmMain
                 ' the function returns False, which callers report as already added. Rows.Add
                 ' takes exactly 15 values for tray columns 0 to 14, and every new tray row starts
                 ' checked.
+                'Mono の DataGrid は、結び付いた空のトレイに最初の行が入ると以後現在行を動かせなくなるので、
+                'そのときは結び付けを外して追加し、下で結び直す
+                If dt2.Rows.Count = 0 Then grdWel.SetDataBinding(Nothing, "")
                 dt2.Rows.Add(True, sTmpInfo(1), sTmpInfo(2), sTmpInfo(3), sTmpInfo(4), _
                                 sTmpInfo(5), sTmpInfo(6), sTmpInfo(7), sTmpInfo(8), sTmpInfo(9), _
                                 sTmpInfo(10), sTmpInfo(11), sTmpInfo(12), sTmpInfo(13), sTmpInfo(14))

@@ -105,6 +105,7 @@ Public Module mdlCommon
     End Sub
 
     'ファイルを開くコマンド (既定は xdg-open、音は aplay) に渡す。待たずに戻る
+    '(Mono の Process.Start(ファイル) は xdg-open まで届かないので、コマンドを直に起動する)
     Public Sub OpenFile(ByVal sFile As String, Optional ByVal sCommand As String = "xdg-open")
         Try
             Process.Start(New ProcessStartInfo(sCommand, """" & sFile & """") With {.UseShellExecute = False, .RedirectStandardError = True})

@@ -75,6 +75,8 @@ Public Class DocumentHistoryToolTests
                 frm.conMenuTrVw_Kakunou.PerformClick()
                 Assert.Equal(2, Table(frm.grdWel).Rows.Count)
                 Assert.Equal("元寇", Table(frm.grdWel).Rows(0)(5))
+                ClickCell(frm, frm.grdWel, 1, 1)
+                Assert.Equal(1, frm.grdWel.CurrentRowIndex)
                 frm.conMenuTrVw_Kakunou.PerformClick()
                 Assert.Equal(2, Table(frm.grdWel).Rows.Count)
                 frm.conMenuTrVw_DeleteNode.PerformClick()
