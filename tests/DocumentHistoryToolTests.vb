@@ -93,6 +93,38 @@ Public Class DocumentHistoryToolTests
             End Sub, TrayPreviewTests.Data)
     End Sub
 
+    ' セット名の変更: 入力欄に書いて確定する (Enter と同じ)
+    Private Shared Sub Rename(ByVal frm As frmMain, ByVal node As TreeNode, ByVal sName As String)
+        CallPrivate(frm, "tvHistory_MouseDown", frm.tvHistory, New MouseEventArgs(MouseButtons.Right, 1, node.Bounds.X + 2, node.Bounds.Y + 2, 0))
+        frm.conMenuTrVw_NameChg.PerformClick()
+        Dim fi As Reflection.FieldInfo = GetType(TreeView).GetField("edit_text_box", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        CType(fi.GetValue(frm.tvHistory), TextBox).Text = sName
+        node.EndEdit(False)
+    End Sub
+
+    <Fact>
+    Public Sub History_RenameSetRefusesSameAndBlankNames()
+        Run(Sub(frm)
+                frm.tvHistory.ExpandAll()
+                Dim node As TreeNode = frm.tvHistory.Nodes(0).Nodes(0)
+                Rename(frm, node, "期末テスト")
+                Assert.Equal(2, GetDataTable("SELECT * FROM TestLogIndex WHERE SetName='期末テスト'").Rows.Count)
+                For i As Integer = 1 To 60
+                    If frm.tvHistory.Nodes(0).Nodes(0) IsNot node Then Exit For
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(50)
+                Next
+                Assert.Equal("期末テスト", frm.tvHistory.Nodes(0).Nodes(0).Text)
+                Assert.NotSame(node, frm.tvHistory.Nodes(0).Nodes(0))
+                frm.tvHistory.ExpandAll()
+                Rename(frm, frm.tvHistory.Nodes(0).Nodes(0), "2")
+                Assert.Equal("同日、同名の名前がすでに登録されています", Messages.Single())
+                Rename(frm, frm.tvHistory.Nodes(0).Nodes(0), " ")
+                Assert.Single(Messages)
+                Assert.Equal(2, GetDataTable("SELECT * FROM TestLogIndex WHERE SetName='期末テスト'").Rows.Count)
+            End Sub, TrayPreviewTests.Data)
+    End Sub
+
     <Fact>
     Public Sub Tools_InstallOptionHelpVersionExit()
         Run(Sub(frm)
