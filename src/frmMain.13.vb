@@ -96,9 +96,7 @@ Partial Public Class frmMain
         Dim sTempFileName As String     '雛形ファイル名
         Dim sTargetColFileName As String
         Dim sFiles As New List(Of String)
-        Dim nStart As Integer
         Dim nLngCnt As Integer
-        Dim objWord As Object
         Dim bWord As Boolean = pb_typSubject.sWpApp.ToLower = "Word".ToLower
         Dim bRet As Boolean = True
         Dim nRow As Integer
@@ -152,66 +150,8 @@ Partial Public Class frmMain
                 End If
 
                 Try
-                    If bWord Then
-                        objWord = CreateObject("Word.Application")
-                        With objWord
-                            .Documents.Add(sTempFileName)
-                            .Selection.InsertAfter(sTargetColFileName & vbCrLf & GetStringFromDataGrid(grdData, nRow, 1) & vbCrLf & vbCrLf)
-                            For Each sFileName In sFiles
-                                .Documents.Open(sFileName)
-                                '「【解答】」から「【解説】」の前 (単問は最後) まで
-                                .Selection.GoTo(-1, , , "【解答】")
-                                nStart = CInt(.Selection.Start)
-                                If bSingle Then
-                                    .Selection.EndKey(6)
-                                Else
-                                    .Selection.GoTo(-1, , , "【解説】")
-                                End If
-                                .Selection.SetRange(nStart, CInt(.Selection.Start))
-                                .Selection.Copy()
-                                .ActiveWindow.Close()
-
-                                .Selection.EndKey(6)
-                                .Selection.Collapse(0)
-                                .Selection.Paste()
-                                .Selection.InsertAfter(vbCrLf)
-                            Next
-                            .Selection.HomeKey(6)
-                        End With
-                    Else
-                        objWord = CreateObject("JXW.Application")
-                        With objWord
-                            .Documents.Open(sTempFileName)
-                            .Visible = False
-                            .TaroLibrary.Insert(sTargetColFileName & vbCrLf & GetStringFromDataGrid(grdData, nRow, 1) & vbCrLf & vbCrLf, 0)
-                            For Each sFileName In sFiles
-                                .Documents.Open(sFileName, , , , , , , 3)
-                                .TaroLibrary.JumpBookmark("【解答】")
-                                .TaroLibrary.RangeMode = 2
-                                .TaroLibrary.RangeStart()
-                                If bSingle Then
-                                    .TaroLibrary.JumpEnd()
-                                Else
-                                    .TaroLibrary.JumpBookmark("【解説】")
-                                    .TaroLibrary.CursorUp()
-                                    .TaroLibrary.StartOfLine(1)
-                                End If
-                                .TaroLibrary.RangeEnd()
-                                .TaroLibrary.Clip()
-                                .TaroLibrary.Quit()
-
-                                .TaroLibrary.JumpEnd()
-                                .TaroLibrary.Paste()
-                                .TaroLibrary.InsertReturn()
-                            Next
-                            .TaroLibrary.JumpStart()
-                        End With
-                    End If
-
-                    objWord.Visible = True
-                    objWord.Activate()
-                    objWord = Nothing
-
+                    '「【解答】」から「【解説】」の前 (単問は最後) まで
+                    MakeWpDocument(bWord, sTempFileName, sTargetColFileName & vbCrLf & GetStringFromDataGrid(grdData, nRow, 1) & vbCrLf & vbCrLf, sFiles, "【解答】", IIf(bSingle, "", "【解説】"))
                 Catch ex As System.Exception
                     'J-Word/J-Taro起動に失敗
                     bRet = False

@@ -37,10 +37,8 @@ Public Class frmMakeTestWiz
         Dim sFiles() As String
         Dim sTempFileName As String
         Dim sDaimonNo As String
-        Dim nStart As Integer
         Dim iRow As Integer
         Dim stHis As HistoryIndex
-        Dim objWord As Object
         Dim sMsg As String
         Dim oCursor As System.Windows.Forms.Cursor = System.Windows.Forms.Cursor.Current
 
@@ -65,54 +63,8 @@ Public Class frmMakeTestWiz
             Next
 
             'テスト文書の作成
-            If bWord Then
-                objWord = CreateObject("Word.Application")
-                With objWord
-                    .Documents.Add(sTempFileName)
-                    For Each sFile As String In sFiles
-                        .Documents.Open(sFile)
-                        '「【問題】」から「【解答】」の前まで
-                        .Selection.GoTo(-1, , , "【問題】")
-                        nStart = CInt(.Selection.Start)
-                        .Selection.GoTo(-1, , , "【解答】")
-                        .Selection.SetRange(nStart, CInt(.Selection.Start))
-                        .Selection.Copy()
-                        .ActiveWindow.Close()
-
-                        .Selection.EndKey(6)
-                        .Selection.Collapse(0)
-                        .Selection.Paste()
-                        .Selection.InsertAfter(vbCrLf)
-                    Next
-                    .Selection.HomeKey(6)
-                End With
-            Else
-                objWord = CreateObject("JXW.Application")
-                With objWord
-                    .Documents.Open(sTempFileName)
-                    .Visible = False
-                    For Each sFile As String In sFiles
-                        .Documents.Open(sFile, , , , , , , 3)
-                        .TaroLibrary.JumpBookmark("【問題】")
-                        .TaroLibrary.RangeMode = 2
-                        .TaroLibrary.RangeStart()
-                        .TaroLibrary.JumpBookmark("【解答】")
-                        .TaroLibrary.CursorUp()
-                        .TaroLibrary.StartOfLine(1)
-                        .TaroLibrary.RangeEnd()
-                        .TaroLibrary.Clip()
-                        .TaroLibrary.Quit()
-
-                        .TaroLibrary.JumpEnd()
-                        .TaroLibrary.Paste()
-                        .TaroLibrary.InsertReturn()
-                    Next
-                    .TaroLibrary.JumpStart()
-                End With
-            End If
-            objWord.Visible = True
-            objWord.Activate()
-            objWord = Nothing
+            '「【問題】」から「【解答】」の前まで
+            MakeWpDocument(bWord, sTempFileName, "", sFiles, "【問題】", "【解答】")
 
             'テスト履歴に記録 (今日の日付、新しいテストID)
             stHis.dateDate = Today

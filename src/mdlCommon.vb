@@ -115,6 +115,73 @@ Public Module mdlCommon
     End Sub
 #End Region
 
+#Region "ワープロ"
+    ''' <summary>
+    ''' ワープロ (bWord が True なら Word、それ以外は一太郎) で雛形から新しい文書を作り、先頭に sHead を書いて、
+    ''' 各ファイルの sFrom から sTo の前まで (sTo が "" なら最後まで) を順に貼り付けて表示する
+    ''' </summary>
+    Public Sub MakeWpDocument(ByVal bWord As Boolean, ByVal sTempFileName As String, ByVal sHead As String, ByVal sFiles As IEnumerable(Of String), ByVal sFrom As String, ByVal sTo As String)
+        Dim objWord As Object
+        Dim nStart As Integer
+        If bWord Then
+            objWord = CreateObject("Word.Application")
+            With objWord
+                .Documents.Add(sTempFileName)
+                If sHead <> "" Then .Selection.InsertAfter(sHead)
+                For Each sFile As String In sFiles
+                    .Documents.Open(sFile)
+                    .Selection.GoTo(-1, , , sFrom)
+                    nStart = CInt(.Selection.Start)
+                    If sTo = "" Then
+                        .Selection.EndKey(6)
+                    Else
+                        .Selection.GoTo(-1, , , sTo)
+                    End If
+                    .Selection.SetRange(nStart, CInt(.Selection.Start))
+                    .Selection.Copy()
+                    .ActiveWindow.Close()
+
+                    .Selection.EndKey(6)
+                    .Selection.Collapse(0)
+                    .Selection.Paste()
+                    .Selection.InsertAfter(vbCrLf)
+                Next
+                .Selection.HomeKey(6)
+            End With
+        Else
+            objWord = CreateObject("JXW.Application")
+            With objWord
+                .Documents.Open(sTempFileName)
+                .Visible = False
+                If sHead <> "" Then .TaroLibrary.Insert(sHead, 0)
+                For Each sFile As String In sFiles
+                    .Documents.Open(sFile, , , , , , , 3)
+                    .TaroLibrary.JumpBookmark(sFrom)
+                    .TaroLibrary.RangeMode = 2
+                    .TaroLibrary.RangeStart()
+                    If sTo = "" Then
+                        .TaroLibrary.JumpEnd()
+                    Else
+                        .TaroLibrary.JumpBookmark(sTo)
+                        .TaroLibrary.CursorUp()
+                        .TaroLibrary.StartOfLine(1)
+                    End If
+                    .TaroLibrary.RangeEnd()
+                    .TaroLibrary.Clip()
+                    .TaroLibrary.Quit()
+
+                    .TaroLibrary.JumpEnd()
+                    .TaroLibrary.Paste()
+                    .TaroLibrary.InsertReturn()
+                Next
+                .TaroLibrary.JumpStart()
+            End With
+        End If
+        objWord.Visible = True
+        objWord.Activate()
+    End Sub
+#End Region
+
 #Region "データベース"
     'データベースが無ければ同梱のスクリプトから作る
     Public Function CreateDBConnStr() As String
