@@ -31,6 +31,19 @@ Public Class DocumentHistoryToolTests
     End Sub
 
     <Fact>
+    Public Sub FileMenu_OpensTheChosenFileAndTheLibrary()
+        Run(Sub(frm)
+                DialogPath = IO.Path.Combine(Sample, "PDF", "H", "0711", "0711H11.pdf")
+                frm.MenuFOpenPDF.PerformClick()
+                DialogPath = IO.Path.Combine(Sample, "WORD", "H", "0711", "0711H12.doc")
+                frm.MenuFOpenWord.PerformClick()
+                Assert.Equal(IO.File.ReadAllText(DialogPath), WpStubs.WpApplication.LastText)
+                frm.MenuFOpenLib.PerformClick()
+                Assert.Equal({Sample, IO.Path.Combine(Sample, "PDF", "H", "0711", "0711H11.pdf")}, Opened(2))
+            End Sub, TrayPreviewTests.Data)
+    End Sub
+
+    <Fact>
     Public Sub Documents_IchitaroAllProblems()
         Run(Sub(frm)
                 frm.MenuEEditDoc.PerformClick()
