@@ -44,6 +44,9 @@ Public Module Harness
     End Sub
 
     Private Sub Start()
+        ' Mono のファイルダイアログは前回のフォルダを ~/.mono/mwf_config に覚え、そのフォルダ (消えた
+        ' 複製の sample など) が無いと無い Desktop を開こうとしてエラー画面で止まるので、覚えを消しておく
+        IO.File.Delete(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".mono", "mwf_config"))
         ' 開くファイルは xdg-open に渡るので、記録するだけの xdg-open を PATH の先に置く
         Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "ct2007z1-bin")
         IO.Directory.CreateDirectory(sDir)
