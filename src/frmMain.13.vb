@@ -27,7 +27,6 @@ Partial Public Class frmMain
     ''' bOpen が False なら有無だけを返す
     ''' </summary>
     Private Function OpenFileData(ByRef grdData As System.Windows.Forms.DataGrid, ByVal bOpen As Boolean, ByVal sKind As String, ByVal sExt As String) As Boolean
-        Dim sFolderName As String       '対象フォルダパス
         Dim sFileName As String         '対象ファイルパス
         Dim sTargetColFileName As String
         Dim bRet As Boolean = True
@@ -42,13 +41,7 @@ Partial Public Class frmMain
             'コード(G1仕様)取得
             sTargetColFileName = GetStringFromDataGrid(grdData, nRow, 12)
 
-            If sTargetColFileName.Substring(4, 1) <> "N" Then
-                sFolderName = pb_typSubject.sDataDir & "\" & sKind & "\" & pb_typSubject.sSubjectCodeSub
-            Else
-                'N教材
-                sFolderName = pb_typSubject.sDataDir & "\" & sKind & "\N"
-            End If
-            sFileName = (sFolderName & "\" & sTargetColFileName.Substring(0, 4) & "\" & sTargetColFileName & sExt).Replace("\"c, IO.Path.DirectorySeparatorChar)
+            sFileName = GetDataFileName(sKind, sTargetColFileName, sExt)
 
             'ファイルチェック
             If Not System.IO.File.Exists(sFileName) Then
@@ -91,7 +84,6 @@ Partial Public Class frmMain
         '--- 定数定義 ---
         Const pc_sTempFileName As String = "B5縦-無地"
 
-        Dim sFolderName As String       '対象フォルダパス
         Dim sFileName As String         '対象ファイルパス
         Dim sTempFileName As String     '雛形ファイル名
         Dim sTargetColFileName As String
@@ -108,19 +100,12 @@ Partial Public Class frmMain
             nRow = grdData.CurrentCell.RowNumber
             sTargetColFileName = GetStringFromDataGrid(grdData, nRow, 12)
 
-            sFolderName = pb_typSubject.sDataDir & IIf(bWord, "\WORD\", "\ICHITARO\")
-            If sTargetColFileName.Substring(4, 1) <> "N" Then
-                sFolderName = sFolderName & pb_typSubject.sSubjectCodeSub
-            Else
-                sFolderName = sFolderName & "N"
-            End If
-
             '単問はそのファイル、大問は 1～F の続き番号のファイル
             If bSingle Then
-                sFileName = sFolderName & "\" & sTargetColFileName.Substring(0, 4) & "\" & sTargetColFileName & IIf(bWord, ".doc", ".jtd")
+                sFileName = GetDataFileName(IIf(bWord, "WORD", "ICHITARO"), sTargetColFileName, IIf(bWord, ".doc", ".jtd"))
                 If System.IO.File.Exists(sFileName) Then sFiles.Add(sFileName)
             Else
-                sFileName = sFolderName & "\" & sTargetColFileName.Substring(0, 4) & "\" & sTargetColFileName.Substring(0, 6) & "?" & IIf(bWord, ".doc", ".jtd")
+                sFileName = GetDataFileName(IIf(bWord, "WORD", "ICHITARO"), sTargetColFileName.Substring(0, 6) & "?", IIf(bWord, ".doc", ".jtd"))
                 For nLngCnt = 1 To "0123456789ABCDEF".Length - 1
                     If Not System.IO.File.Exists(sFileName.Replace("?", ("0123456789ABCDEF").Substring(nLngCnt, 1))) Then Exit For
                     sFiles.Add(sFileName.Replace("?", ("0123456789ABCDEF").Substring(nLngCnt, 1)))

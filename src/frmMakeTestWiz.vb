@@ -36,7 +36,6 @@ Public Class frmMakeTestWiz
         Dim bWord As Boolean = pb_typSubject.sWpApp.ToLower = "Word".ToLower
         Dim sFiles() As String
         Dim sTempFileName As String
-        Dim sDaimonNo As String
         Dim iRow As Integer
         Dim stHis As HistoryIndex
         Dim sMsg As String
@@ -49,9 +48,7 @@ Public Class frmMakeTestWiz
             '問題ごとの単問ファイル
             ReDim sFiles(UBound(pb_sMakeTestData, 1))
             For iRow = 0 To UBound(pb_sMakeTestData, 1)
-                sDaimonNo = pb_sMakeTestData(iRow, 11)
-                sFiles(iRow) = pb_typSubject.sDataDir & IIf(bWord, "\WORD\", "\ICHITARO\") & IIf(sDaimonNo.Substring(4, 1) <> "N", pb_typSubject.sSubjectCodeSub, "N") _
-                    & "\" & sDaimonNo.Substring(0, 4) & "\" & sDaimonNo & IIf(bWord, ".doc", ".jtd")
+                sFiles(iRow) = GetDataFileName(IIf(bWord, "WORD", "ICHITARO"), pb_sMakeTestData(iRow, 11), IIf(bWord, ".doc", ".jtd"))
             Next
             sTempFileName = pb_typSubject.sTempDir & IIf(bWord, "\WORD\" & pc_sTempFileName & ".dot", "\ICHITARO\" & pc_sTempFileName & ".jtt")
             For Each sFile As String In sFiles.Concat(New String() {sTempFileName})

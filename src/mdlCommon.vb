@@ -104,6 +104,12 @@ Public Module mdlCommon
         End Try
     End Sub
 
+    '問題のファイルのパス (データフォルダ\種類\科目またはN\INDEX\ファイルNO.拡張子)
+    Public Function GetDataFileName(ByVal sKind As String, ByVal sFileNo As String, ByVal sExt As String) As String
+        Return (pb_typSubject.sDataDir & "\" & sKind & "\" & IIf(sFileNo.Substring(4, 1) <> "N", pb_typSubject.sSubjectCodeSub, "N") _
+            & "\" & sFileNo.Substring(0, 4) & "\" & sFileNo & sExt).Replace("\"c, IO.Path.DirectorySeparatorChar)
+    End Function
+
     'ファイルを開くコマンド (既定は xdg-open、音は aplay) に渡す。待たずに戻る
     '(Mono の Process.Start(ファイル) は xdg-open まで届かないので、コマンドを直に起動する)
     Public Sub OpenFile(ByVal sFile As String, Optional ByVal sCommand As String = "xdg-open")
