@@ -130,14 +130,6 @@ Partial Public Class frmMain
         OpenMakeTest()
     End Sub
 
-    'トレイから 1 行削除
-    Private Sub conMenuWel_TrayDel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuWel_TrayDel.Click
-        PlaySound("Type.wav")
-        If GetRecordsCount(grdWel) > 0 Then
-            CType(grdWel.DataSource, DataSet).Tables(grdWel.DataMember).Rows.RemoveAt(grdWel.CurrentCell.RowNumber)
-        End If
-    End Sub
-
     '検索結果の表示列を見出しとともにテキストファイルに書き出す
     Private Sub MenuTResultExp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuTResultExp.Click
         Dim lstLine As New List(Of String)

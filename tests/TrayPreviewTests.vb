@@ -63,7 +63,7 @@ Public Class TrayPreviewTests
     End Sub
 
     <Fact>
-    Public Sub Tray_ReorderDeleteAndClear()
+    Public Sub Tray_ReorderAndClear()
         Run(Sub(frm)
                 PutRows(frm, 0, 1, 2)
                 ClickCell(frm, frm.grdWel, 1, 1)
@@ -77,9 +77,6 @@ Public Class TrayPreviewTests
                 ClickCell(frm, frm.grdWel, 0, 2, MouseButtons.Left, 2)
                 Assert.Equal("0711H21", Table(frm.grdWel).Rows(0)(12))
                 Assert.Equal("0711H12", Table(frm.grdWel).Rows(2)(12))
-                ClickCell(frm, frm.grdWel, 0, 2, MouseButtons.Right)
-                frm.conMenuWel_TrayDel.PerformClick()
-                Assert.Equal(New Object() {"0711H11", "0711H12"}, Table(frm.grdWel).Rows.Cast(Of DataRow).Select(Function(r) r(12)).ToArray())
                 frm.btnWelClear.PerformClick()
                 Assert.Equal("トレイにある問題を削除しますか？", Messages.Last())
                 Assert.Equal(0, Table(frm.grdWel).Rows.Count)
