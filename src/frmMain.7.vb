@@ -408,6 +408,8 @@ Partial Public Class frmMain
             .DataBindings.Clear()
 
             .SetDataBinding(dsSearchTree, "T_SrchTree")
+            '行の無いグリッドがフォーカスを受けると Mono の DataGrid が 0 行目を編集しようとして落ちるので、新規行を許さない
+            CType(CType(.BindingContext(dsSearchTree, "T_SrchTree"), CurrencyManager).List, DataView).AllowNew = False
         End With
 
         With dtbSearchTree

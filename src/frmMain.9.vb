@@ -586,6 +586,9 @@ Partial Public Class frmMain
                 If i = 0 Then
                     ' Column 0 is the Boolean check column; all others are stored as String.
                     textColumn(i) = New DataGridBoolColumn()
+                    'Mono の DataGridBoolColumn は最初から 0 行目を編集中として扱い (チェックが空に見え、空のトレイから
+                    'フォーカスが離れると落ちる)、編集中の行を -1 で始めないので、ここで -1 にしておく
+                    GetType(DataGridBoolColumn).GetField("editing_row", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(textColumn(i), -1)
                     datatable.Columns.Add(pb_sMappingNameTbl2(i), System.Type.GetType("System.Boolean"))
                 Else
                     textColumn(i) = New DataGridTextBoxColumn()

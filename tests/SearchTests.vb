@@ -153,7 +153,8 @@ Public Class SearchTests
                 Assert.Equal("全レコード>2006年度～", SearchPath(frm))
                 frm.btnJKForward.PerformClick()
                 Assert.Equal(8, Count(frm))
-                ' 見出し「全レコード」をクリック
+                ' 見出し「全レコード」をクリック (本物のクリックと同じく、行の無いサーチツリーが先にフォーカスを受ける)
+                frm.grdSearchTree.Select()
                 CallPrivate(frm, "grdSearchTree_MouseDown", frm.grdSearchTree, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
                 CallPrivate(frm, "grdSearchTree_MouseUp", frm.grdSearchTree, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
                 Assert.Equal(36, Count(frm))

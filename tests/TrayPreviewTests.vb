@@ -65,6 +65,9 @@ Public Class TrayPreviewTests
     <Fact>
     Public Sub Tray_ReorderAndClear()
         Run(Sub(frm)
+                ' 空のトレイがフォーカスを受けて離れても落ちない
+                frm.grdWel.Select()
+                frm.grdResult.Select()
                 PutRows(frm, 0, 1, 2)
                 ClickCell(frm, frm.grdWel, 1, 1)
                 Assert.Equal("0711H12", frm.txtFileNo.Text)
@@ -80,6 +83,8 @@ Public Class TrayPreviewTests
                 frm.btnWelClear.PerformClick()
                 Assert.Equal("トレイにある問題を削除しますか？", Messages.Last())
                 Assert.Equal(0, Table(frm.grdWel).Rows.Count)
+                frm.grdWel.Select()
+                frm.grdResult.Select()
             End Sub, Data)
     End Sub
 
