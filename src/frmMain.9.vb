@@ -185,6 +185,7 @@ Partial Public Class frmMain
             ' means no row.
             If pv_bAllowDragDrop And 0 <= CInt(pv_sDropDownRow) Then
                 pv_sWhichDragFrom = "Result"    'grdResult/grdWel
+                pv_bAllowDragDrop = False       'Mono はドラッグ中も MouseMove を送るので、DoDragDrop の前に落とす
                 ' DoDragDrop does not return until the drop ends. The data is the row number as
                 ' text, and pv_sWhichDragFrom records the source grid, "Result" here, for the drop
                 ' side.
