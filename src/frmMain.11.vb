@@ -304,6 +304,9 @@ Exception:
                 Next i
 
         End Select
+        'Mono の DataGrid は書き換えたセルを描き直さないので、両グリッドを描き直す
+        grdResult.Invalidate()
+        grdWel.Invalidate()
 		
 		Me.ResumeLayout()
 

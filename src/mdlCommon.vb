@@ -289,6 +289,8 @@ Public Module mdlCommon
             oTbl.Rows(iRow1)(iCol) = oTbl.Rows(iRow2)(iCol)
             oTbl.Rows(iRow2)(iCol) = oWork
         Next
+        'Mono の DataGrid は入れ替えた行の一部のセルを描き直さないので、全体を描き直す
+        grdData.Invalidate()
     End Sub
 
     Public Sub GetFileID(ByRef grdData As DataGrid, ByVal iRow As Integer, ByRef sFileID As String, ByRef sMondaiID As String, ByRef sDaimonNo As String)
