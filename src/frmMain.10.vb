@@ -190,7 +190,7 @@ Partial Public Class frmMain
 				Case MouseButtons.Right
 					Exit Sub
 				Case MouseButtons.Left
-					If nowRow < 0 Then
+					If nowRow < 0 Or pv_iWelMouseDownRow < 0 Then
 						Exit Sub
 					End If
 					' Releasing on a different row from the one pressed swaps the two rows. The

@@ -284,6 +284,8 @@ Exception:
         ' reload.
         Select Case pv_iActiveGrid
             Case 0
+                '並べ替えた表示の行をテーブルの行番号にする
+                iRow = dtGrid1.Rows.IndexOf(CType(CType(grdResult.BindingContext(grdResult.DataSource, grdResult.DataMember), CurrencyManager).List, DataView)(iRow).Row)
                 dtGrid1.Rows(iRow).Item(3) = Replace(strWork, "''", "'")
                 ' 母グリッドデータ更新
                 For i = 0 To dtGrid2.Rows.Count - 1
@@ -313,6 +315,7 @@ Exception:
         Exit Sub
 
 Exception: 
+        cnDB.Close()
         MessageBox.Show("frmMain:txtMemo_LostFocus：" & Err.Number & Chr(13) & Chr(10) & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 	End Sub
 	
@@ -381,6 +384,7 @@ Exception:
 		Exit Sub
 		
 Exception: 
+        cnDB.Close()
         MessageBox.Show("frmMain:txtKaniHyouji_LostFocus：" & Err.Number & Chr(13) & Chr(10) & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 	End Sub
 	
@@ -449,6 +453,7 @@ Exception:
 		Exit Sub
 		
 Exception: 
+        cnDB.Close()
         MessageBox.Show("frmMain:txtBikou_LostFocus：" & Err.Number & Chr(13) & Chr(10) & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 	End Sub
 		

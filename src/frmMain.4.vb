@@ -259,6 +259,8 @@ Partial Public Class frmMain
                 Catch ex As System.Exception
                     'J-Word/J-Taro起動に失敗
                     bRet = False
+                    '途中まで作った文書は隠したままにせず見せる
+                    If Not objWord Is Nothing Then objWord.Visible = True
 
                     System.Windows.Forms.Cursor.Current = oCursor
 

@@ -71,6 +71,7 @@ Partial Public Class frmMain
             Return 0
 
         Catch oExcept As Exception
+            oDBConn.Close()
             sErrMsg = Err.Description
             Return Err.Number
         End Try
@@ -97,6 +98,7 @@ Partial Public Class frmMain
             UpdateKeyDate = 0
 
         Catch oExcept As Exception
+            oDBConn.Close()
             sErrMsg = Err.Description
             UpdateKeyDate = Err.Number
         End Try
@@ -176,6 +178,7 @@ Partial Public Class frmMain
             Return 0
 
         Catch oExcept As Exception
+            oDBConn.Close()
             sErrMsg = Err.Description
             Return Err.Number
         End Try

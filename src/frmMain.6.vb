@@ -384,6 +384,7 @@ Partial Public Class frmMain
 		Dim iKeep As Integer
 		Dim sNendoKeep, sNendoStart As String
         Dim sNendoFinish As String
+        Dim iSQLHistoryCount As Integer = pb_iSQLHistoryCount '失敗したときに戻す検索履歴の位置
 		
 		'テキストボックスにフォーカスを移す(LostFocusを発生させるため)
 		Me.ActiveControl = Me.txtDummy
@@ -557,7 +558,10 @@ Partial Public Class frmMain
             End If
 
         Catch excp As Exception
-
+            Cursor.Current = OldCursor
+            MessageBox.Show("frmMain:btnJKNendoExec_Click：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            '足した年度の条件を取り消す
+            If pb_iSQLHistoryCount > iSQLHistoryCount Then RollbackSQLHistory()
         End Try
 
         Cursor.Current = OldCursor

@@ -61,6 +61,7 @@ Partial Public Class frmMain
             sNewName = e.Label
             '-- 空白の場合は処理を抜ける
             If Trim(sNewName) = "" Then
+                e.CancelEdit = True
                 Try
                     pv_TvnSelectedNode.EndEdit(True)
                 Catch ex As Exception
@@ -78,6 +79,7 @@ Partial Public Class frmMain
                 ' "root\child" against "day\new name".
                 If ActRecursive(tvnNode, sItem) = False Then
                     MsgBox("同日、同名の名前がすでに登録されています", MsgBoxStyle.Exclamation, "エラー")
+                    e.CancelEdit = True
                     Try
                         pv_TvnSelectedNode.EndEdit(True)
                     Catch ex As Exception
@@ -103,6 +105,11 @@ Partial Public Class frmMain
             Catch ex As Exception
             End Try
             Call UpdateTestLogIndex(stypHistory, sName1, strRet)
+            If strRet <> "" Then
+                MsgBox("履歴の名前の変更に失敗しました", MsgBoxStyle.Exclamation, "エラー")
+                e.CancelEdit = True
+                Exit Sub
+            End If
             'ソートさせるため、タイマーで履歴ツリーを作り直す
             Timer1.Enabled = True
         Catch ex As Exception
@@ -212,9 +219,10 @@ Partial Public Class frmMain
         Dim tvn1, tvn2, tvn3 As TreeNode
 
         Try
-            For Each tvn1 In tvHistory.Nodes
+            '消しても次のノードを飛ばさないよう、写しを順に見る
+            For Each tvn1 In New ArrayList(tvHistory.Nodes)
                 jj = 0
-                For Each tvn2 In tvn1.Nodes
+                For Each tvn2 In New ArrayList(tvn1.Nodes)
                     kk = 0
                     For Each tvn3 In tvn2.Nodes
                         kk = kk + 1
@@ -399,6 +407,7 @@ Partial Public Class frmMain
             .Width = CInt(grfSearchTree.MeasureString(pv_sSTColumn(0), grdSearchTree.HeaderFont).Width + 5)
             .ReadOnly = True
         End With
+        grfSearchTree.Dispose()
         dtgtsStyle.GridColumnStyles.Add(dtgcsStyle)
 
         With grdSearchTree
@@ -526,6 +535,7 @@ Partial Public Class frmMain
                         End With
                     End If
                 Next
+                grfSearchTree.Dispose()
             End With
 
         Catch ex As Exception
@@ -597,6 +607,7 @@ Partial Public Class frmMain
                 End With
                 dtgtsStyle.GridColumnStyles.Add(dtgcsStyle)
             Next
+            grfSearchTree.Dispose()
             With grdSearchTree
                 .TableStyles.Clear()
                 .TableStyles.Add(dtgtsStyle)

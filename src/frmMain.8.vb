@@ -121,6 +121,7 @@ Partial Public Class frmMain
                             sze.Width + 5
                     End If
                 Next
+                g.Dispose()
             End With
         Catch oError As Exception
 

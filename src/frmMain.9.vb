@@ -765,7 +765,7 @@ Partial Public Class frmMain
 
     Private Sub OpenMakeTest()
 
-        Dim oFrmMakeTestWiz As New frmMakeTestWiz
+        Dim oFrmMakeTestWiz As frmMakeTestWiz
 
         Dim ds As DataSet = CType(grdWel.DataSource, DataSet)
         Dim dt As DataTable = ds.Tables(grdWel.DataMember)
@@ -835,7 +835,9 @@ Partial Public Class frmMain
         Next
 
         'オブジェクト化されたウィザード呼び出し
+        oFrmMakeTestWiz = New frmMakeTestWiz
         oFrmMakeTestWiz.ShowDialog()
+        oFrmMakeTestWiz.Dispose()
 
         '履歴ツリー
         SetHistoryTree()

@@ -276,8 +276,8 @@ Public Module mdlCommon
     End Function
 
     Public Function GetStringFromDataGrid(ByRef grdData As DataGrid, ByVal iRow As Integer, ByVal iCol As Integer) As String
-        '並べ替えた表示の順 (DefaultView) で読む
-        Return CType(grdData.DataSource, DataSet).Tables(grdData.DataMember).DefaultView(iRow)(iCol) & ""
+        'グリッドが並べ替えた表示の順 (グリッドのビュー) で読む
+        Return CType(CType(grdData.BindingContext(grdData.DataSource, grdData.DataMember), CurrencyManager).List, DataView)(iRow)(iCol) & ""
     End Function
 
     '2 行の 0～iLastCol 列を入れ替える

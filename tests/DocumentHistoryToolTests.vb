@@ -94,6 +94,7 @@ Public Class DocumentHistoryToolTests
                 Assert.Equal(2, Table(frm.grdWel).Rows.Count)
                 frm.conMenuTrVw_DeleteNode.PerformClick()
                 Assert.Equal(2, GetDataTable("SELECT * FROM TestLogIndex").Rows.Count)
+                Assert.Equal("2", frm.tvHistory.Nodes(0).Nodes(0).Text)
                 Dim nodeDate As TreeNode = frm.tvHistory.Nodes(0)
                 CallPrivate(frm, "tvHistory_MouseDown", frm.tvHistory, New MouseEventArgs(MouseButtons.Right, 1, nodeDate.Bounds.X + 2, nodeDate.Bounds.Y + 2, 0))
                 frm.conMenuTrVw_DeleteNode.PerformClick()
@@ -132,8 +133,10 @@ Public Class DocumentHistoryToolTests
                 frm.tvHistory.ExpandAll()
                 Rename(frm, frm.tvHistory.Nodes(0).Nodes(0), "2")
                 Assert.Equal("同日、同名の名前がすでに登録されています", Messages.Single())
+                Assert.Equal("期末テスト", frm.tvHistory.Nodes(0).Nodes(0).Text)
                 Rename(frm, frm.tvHistory.Nodes(0).Nodes(0), " ")
                 Assert.Single(Messages)
+                Assert.Equal("期末テスト", frm.tvHistory.Nodes(0).Nodes(0).Text)
                 Assert.Equal(2, GetDataTable("SELECT * FROM TestLogIndex WHERE SetName='期末テスト'").Rows.Count)
             End Sub, TrayPreviewTests.Data)
     End Sub

@@ -124,6 +124,17 @@ Public Class TrayPreviewTests
                 Assert.Equal(New Object() {"新しいメモ", "新しい備考", "簡易表示の文"}, row.ItemArray)
                 Assert.Equal("新しいメモ", Table(frm.grdResult).Rows(1)(3))
                 Assert.Equal("新しいメモ", Table(frm.grdWel).Rows(0)(3))
+                '見出しで並べ替えた一覧: 表示している行を見せ、その行にメモを書く
+                Dim r As Drawing.Rectangle = frm.grdResult.GetCellBounds(0, 1)
+                CallPrivate(frm.grdResult, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, r.X + 2, r.Y - r.Height \ 2, 0))
+                CallPrivate(frm.grdResult, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, r.X + 2, r.Y - r.Height \ 2, 0))
+                frm.grdResult.CurrentRowIndex = 0
+                Assert.Equal("9012H11", frm.txtFileNo.Text)
+                If frm.txtMemo.ReadOnly Then frm.btnLockMemo.PerformClick()
+                frm.txtMemo.Text = "並べ替え後のメモ"
+                CallPrivate(frm, "txtMemo_LostFocus", frm.txtMemo, EventArgs.Empty)
+                Assert.Equal("並べ替え後のメモ", GetDataTable("SELECT MainMemo FROM MainIndex WHERE MondaiID=10033").Rows(0)(0))
+                Assert.Equal("並べ替え後のメモ", frm.grdResult(0, 3))
             End Sub, Data)
     End Sub
 
