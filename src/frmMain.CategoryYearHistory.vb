@@ -39,11 +39,11 @@ Partial Public Class frmMain
 								sWord(0) = CStr(lboxJKDaibunrui.SelectedItem)
 								
 								' With the checkbox on, the tree label is wrapped as STR_TREENOT &
-								' word & ")". bNot is also passed on so the condition itself is
+								' word & STR_TREENOTEND. bNot is also passed on so the condition itself is
 								' built as an exclusion.
 								If bNot Then
 									'/記号あり
-									sEx = STR_TREENOT & sWord(0) & ")"
+									sEx = STR_TREENOT & sWord(0) & STR_TREENOTEND
 								Else
 									sEx = sWord(0)
 								End If
@@ -51,7 +51,7 @@ Partial Public Class frmMain
 								' The step is checked against the search path before any query
 								' runs. This keeps an existing condition from being applied twice,
 								' and nothing has to be rolled back.
-								If IsExistSearchTree(">" & sEx) Then
+								If IsExistSearchTree(STR_TREEPAUSE & sEx) Then
 									Return
 								End If
 								
@@ -61,7 +61,7 @@ Partial Public Class frmMain
 									RollbackSQLHistory()
 								Else
 									'SearchTreeに追加
-									AddSearchTree(">" & sEx)
+									AddSearchTree(STR_TREEPAUSE & sEx)
 								End If
 								
 							Case 1
@@ -73,12 +73,12 @@ Partial Public Class frmMain
 											
 											If bNot Then
 												'/記号あり
-												sEx = STR_TREENOT & sWord(0) & ")"
+												sEx = STR_TREENOT & sWord(0) & STR_TREENOTEND
 											Else
 												sEx = sWord(0)
 											End If
 											
-											If IsExistSearchTree(">" & sEx) Then
+											If IsExistSearchTree(STR_TREEPAUSE & sEx) Then
 												Return
 											End If
 											
@@ -88,7 +88,7 @@ Partial Public Class frmMain
 												RollbackSQLHistory()
 											Else
 												'SearchTreeに追加
-												AddSearchTree(">" & sEx)
+												AddSearchTree(STR_TREEPAUSE & sEx)
 											End If
 											
 										Case 1
@@ -97,12 +97,12 @@ Partial Public Class frmMain
 											
 											If bNot Then
 												'/記号あり
-												sEx = STR_TREENOT & sWord(0) & ")"
+												sEx = STR_TREENOT & sWord(0) & STR_TREENOTEND
 											Else
 												sEx = sWord(0)
 											End If
 											
-											If IsExistSearchTree(">" & sEx) Then
+											If IsExistSearchTree(STR_TREEPAUSE & sEx) Then
 												Return
 											End If
 											
@@ -112,7 +112,7 @@ Partial Public Class frmMain
 												RollbackSQLHistory()
 											Else
 												'SearchTreeに追加
-												AddSearchTree(">" & sEx)
+												AddSearchTree(STR_TREEPAUSE & sEx)
 											End If
 											
 										Case Else
@@ -136,10 +136,10 @@ Partial Public Class frmMain
 											
 											If bNot Then
 												'/記号あり
-												sEx = STR_TREENOT & sEx & ")"
+												sEx = STR_TREENOT & sEx & STR_TREENOTEND
 											End If
 											
-											If IsExistSearchTree(">" & sEx) Then
+											If IsExistSearchTree(STR_TREEPAUSE & sEx) Then
 												Return
 											End If
 											
@@ -149,7 +149,7 @@ Partial Public Class frmMain
 												RollbackSQLHistory()
 											Else
 												'SearchTreeに追加
-												AddSearchTree(">" & sEx)
+												AddSearchTree(STR_TREEPAUSE & sEx)
 											End If
 											
 									End Select
@@ -173,10 +173,10 @@ Partial Public Class frmMain
 								
 								If bNot Then
 									'/記号あり
-									sEx = STR_TREENOT & sEx & ")"
+									sEx = STR_TREENOT & sEx & STR_TREENOTEND
 								End If
 								
-								If IsExistSearchTree(">" & sEx) Then
+								If IsExistSearchTree(STR_TREEPAUSE & sEx) Then
 									Return
 								End If
 								
@@ -186,7 +186,7 @@ Partial Public Class frmMain
 									RollbackSQLHistory()
 								Else
 									'SearchTreeに追加
-									AddSearchTree(">" & sEx)
+									AddSearchTree(STR_TREEPAUSE & sEx)
 								End If
 								
 						End Select
@@ -210,10 +210,10 @@ Partial Public Class frmMain
 					
 					If bNot Then
 						'/記号あり
-						sEx = STR_TREENOT & sEx & ")"
+						sEx = STR_TREENOT & sEx & STR_TREENOTEND
 					End If
 					
-					If IsExistSearchTree(">" & sEx) Then
+					If IsExistSearchTree(STR_TREEPAUSE & sEx) Then
 						Return
 					End If
 					
@@ -223,7 +223,7 @@ Partial Public Class frmMain
 						RollbackSQLHistory()
 					Else
 						'SearchTreeに追加
-						AddSearchTree(">" & sEx)
+						AddSearchTree(STR_TREEPAUSE & sEx)
 					End If
 					
 			End Select
@@ -413,7 +413,7 @@ Partial Public Class frmMain
         sNendoWork(1) = False
         sNendoWork(0) = False
 
-        ' bNot is reused here as an "all unchecked" flag, and at 422 it is reset to mean "no year
+        ' bNot is reused here as an "all unchecked" flag, and below it is set again to mean "no year
         ' written yet", so the first year gets no leading comma.
         bNot = True
 
@@ -520,7 +520,7 @@ Partial Public Class frmMain
 
             ' The duplicate check compares the year label, not the SQL, so the same years picked
             ' again are caught before anything is added to the WHERE clause.
-            If IsExistSearchTree(">" & sNendoKeep) Then
+            If IsExistSearchTree(STR_TREEPAUSE & sNendoKeep) Then
                 Exit Sub
             End If
 
@@ -549,7 +549,7 @@ Partial Public Class frmMain
             If 0 < iRec Then
                 '検索ツリーを進める
                 pb_iSearchTreeIndex = pb_iSearchTreeIndex + 1
-                AddSearchTree(">" & sNendoKeep)
+                AddSearchTree(STR_TREEPAUSE & sNendoKeep)
             Else
                 '該当データなし
                 RollbackSQLHistory()
@@ -631,10 +631,10 @@ Partial Public Class frmMain
                 End If
                 ' The item text is "入試情報|設問|ファイル|ID", which SetHisFromNode splits back into
                 ' fields. The order and separator must match.
-                tvHistory.Nodes(iParentNode).Nodes(iNextChild).Nodes.Add(CStr(stHistoryIndex(iCnt).sNyushiInfo & "|" _
+                tvHistory.Nodes(iParentNode).Nodes(iNextChild).Nodes.Add(stHistoryIndex(iCnt).sNyushiInfo & "|" _
                 & stHistoryIndex(iCnt).sMondai & "|" _
                 & stHistoryIndex(iCnt).sFileNo & "|" _
-                & stHistoryIndex(iCnt).sMondaiID))
+                & stHistoryIndex(iCnt).sMondaiID)
 
             Next
 

@@ -33,11 +33,11 @@ Partial Public Class frmMain
         If sWord = "" Then Exit Sub
 
         If rdoMemo.Checked Then
-            sSearchWord = ">" & STR_TREEFREEMEMO & sWord & STR_TREEFREEEND
+            sSearchWord = STR_TREEPAUSE & STR_TREEFREEMEMO & sWord & STR_TREEFREEEND
         ElseIf rdoBunrui.Checked Then
-            sSearchWord = ">" & STR_TREEFREEBUNRUI & sWord & STR_TREEFREEEND
+            sSearchWord = STR_TREEPAUSE & STR_TREEFREEBUNRUI & sWord & STR_TREEFREEEND
         Else
-            sSearchWord = ">" & STR_TREEFREEMONDAI & sWord & STR_TREEFREEEND
+            sSearchWord = STR_TREEPAUSE & STR_TREEFREEMONDAI & sWord & STR_TREEFREEEND
         End If
 
         If IsExistSearchTree(sSearchWord) Then

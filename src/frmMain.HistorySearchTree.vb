@@ -54,7 +54,7 @@ Partial Public Class frmMain
             sFullPath = pv_TvnBeforeEditNode.FullPath
             ' Text before the first backslash is the date; a path with no backslash makes the
             ' length -1 and Mid throws.
-            sDay = Mid(CStr(sFullPath), 1, sFullPath.IndexOf("\"))
+            sDay = Mid(sFullPath, 1, sFullPath.IndexOf("\"))
             Dim sItem As String
             sItem = e.Node.Text
             Dim sNewName As String
@@ -262,15 +262,15 @@ Partial Public Class frmMain
             '選択されているlayerを求める
             Dim iLevel As Integer
 
-            iLevel = GetNodeLevel(CStr(sFulPath))
+            iLevel = GetNodeLevel(sFulPath)
 
             ' Levels 1 and 2 take the date from the first path segment; at level 0 the whole path
             ' is the date.
             If iLevel > 0 Then
                 'レコードに影響のあるLayer
-                sDay = Mid(CStr(sFulPath), 1, sFulPath.IndexOf("\"))
+                sDay = Mid(sFulPath, 1, sFulPath.IndexOf("\"))
             Else
-                sDay = CStr(sFulPath)
+                sDay = sFulPath
             End If
 
             'layerべつの処理を分ける
@@ -284,13 +284,13 @@ Partial Public Class frmMain
                     For Each tvn2 In tvn1.Nodes
                         numTvn = numTvn + 1
                         sFulPath = tvn2.FullPath
-                        sSlipNO = GetNodeItem(CStr(sFulPath), 2)
+                        sSlipNO = GetNodeItem(sFulPath, 2)
                         ' Takes 7 characters starting 13 from the end of the slip-level label; a
                         ' 20-character label gives Substring(7, 7), characters 8 to 14. A label
                         ' shorter than 13 characters throws and ends the whole deletion in the
                         ' outer handler.
                         sSlipNO = sSlipNO.Substring(Len(sSlipNO) - 13, 7)
-                        sSetName = GetNodeItem(CStr(sFulPath), 1)
+                        sSetName = GetNodeItem(sFulPath, 1)
                         strRet = DeleteTestLogIndex(sDay, sSlipNO, sSetName, sMsg)
 
                         ' Exits before any node of the current group is removed from the tree,
@@ -316,9 +316,9 @@ Partial Public Class frmMain
                 For Each tvn2 In pv_TvnSelectedNode.Nodes
                     numTvn = numTvn + 1
                     sFulPath = tvn2.FullPath
-                    sSlipNO = GetNodeItem(CStr(sFulPath), 2)
+                    sSlipNO = GetNodeItem(sFulPath, 2)
                     sSlipNO = sSlipNO.Substring(Len(sSlipNO) - 13, 7)
-                    sSetName = GetNodeItem(CStr(sFulPath), 1)
+                    sSetName = GetNodeItem(sFulPath, 1)
                     strRet = DeleteTestLogIndex(sDay, sSlipNO, sSetName, sMsg)
 
                     If strRet <> "" Then
@@ -334,9 +334,9 @@ Partial Public Class frmMain
                 Next
             ElseIf iLevel = 2 Then
                 '伝票番号(trvid=2)選択時
-                sSlipNO = GetNodeItem(CStr(sFulPath), 2)
+                sSlipNO = GetNodeItem(sFulPath, 2)
                 sSlipNO = sSlipNO.Substring(Len(sSlipNO) - 13, 7)
-                sSetName = GetNodeItem(CStr(sFulPath), 1)
+                sSetName = GetNodeItem(sFulPath, 1)
                 strRet = DeleteTestLogIndex(sDay, sSlipNO, sSetName, sMsg)
 
                 If strRet <> "" Then
@@ -362,7 +362,7 @@ Partial Public Class frmMain
     Private Sub conMenuTrVw_NameChg_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuTrVw_NameChg.Click
         Try
             Dim iLevel As Integer
-            iLevel = GetNodeLevel(CStr(pv_sTvFullPath))
+            iLevel = GetNodeLevel(pv_sTvFullPath)
             ' Only name-level nodes are renamed; AfterLabelEdit builds "day\new name" on that
             ' assumption.
             If iLevel = 1 Then
@@ -404,7 +404,7 @@ Partial Public Class frmMain
             .MappingName = "0"
             .HeaderText = pv_sSTColumn(0)
             ' Measured header width plus 5 px; 52.3 gives 57.3, stored as 57.
-            .Width = CInt(grfSearchTree.MeasureString(pv_sSTColumn(0), grdSearchTree.HeaderFont).Width + 5)
+            .Width = CInt(grfSearchTree.MeasureString(pv_sSTColumn(0), grdSearchTree.HeaderFont).Width + APPEND_ITEMWIDTH)
             .ReadOnly = True
         End With
         grfSearchTree.Dispose()
@@ -531,7 +531,7 @@ Partial Public Class frmMain
                     Else
                         With .TableStyles(0).GridColumnStyles(CStr(iIndex))
                             stSize = grfSearchTree.MeasureString(pv_sSTColumn(iIndex), grdSearchTree.HeaderFont)
-                            .Width = CInt(stSize.Width + 5)
+                            .Width = CInt(stSize.Width + APPEND_ITEMWIDTH)
                         End With
                     End If
                 Next
@@ -602,7 +602,7 @@ Partial Public Class frmMain
                 With dtgcsStyle
                     .MappingName = CStr(i)
                     .HeaderText = pv_sSTColumn(i)
-                    .Width = CInt(grfSearchTree.MeasureString(pv_sSTColumn(i), grdSearchTree.HeaderFont).Width + 5)
+                    .Width = CInt(grfSearchTree.MeasureString(pv_sSTColumn(i), grdSearchTree.HeaderFont).Width + APPEND_ITEMWIDTH)
                     .ReadOnly = True
                 End With
                 dtgtsStyle.GridColumnStyles.Add(dtgcsStyle)

@@ -212,14 +212,14 @@ Partial Public Class frmMain
         ' The ">"-prefixed label marks a condition already in the search tree, so the same filter
         ' is never ANDed in twice. This check must come before SearchJKKamoku, which appends to
         ' the WHERE string.
-        If IsExistSearchTree(">" & sSearchWord) Then
+        If IsExistSearchTree(STR_TREEPAUSE & sSearchWord) Then
             Exit Sub
         End If
 
         ' A search with no hits has already appended its condition, so RollbackSQLHistory is
         ' needed to remove it again.
         If SearchJKKamoku(1) > 0 Then
-            AddSearchTree(">" & sSearchWord)
+            AddSearchTree(STR_TREEPAUSE & sSearchWord)
         Else
             RollbackSQLHistory()
         End If
@@ -242,12 +242,12 @@ Partial Public Class frmMain
         ActiveControl = txtDummy 'コントロールからフォーカスをはずす
         Application.DoEvents()
 
-        If IsExistSearchTree(">" & sSearchWord) Then
+        If IsExistSearchTree(STR_TREEPAUSE & sSearchWord) Then
             Exit Sub
         End If
 
         If SearchJKKamoku(2) > 0 Then
-            AddSearchTree(">" & sSearchWord)
+            AddSearchTree(STR_TREEPAUSE & sSearchWord)
         Else
             RollbackSQLHistory()
         End If
@@ -322,12 +322,12 @@ Partial Public Class frmMain
         ActiveControl = txtDummy 'コントロールからフォーカスをはずす
         Application.DoEvents()
 
-        If IsExistSearchTree(">" & sSearchWord) Then
+        If IsExistSearchTree(STR_TREEPAUSE & sSearchWord) Then
             Exit Sub
         End If
 
         If SearchJKKatei(1) > 0 Then
-            AddSearchTree(">" & sSearchWord)
+            AddSearchTree(STR_TREEPAUSE & sSearchWord)
         Else
             RollbackSQLHistory()
         End If
@@ -342,12 +342,12 @@ Partial Public Class frmMain
         ActiveControl = txtDummy 'コントロールからフォーカスをはずす
         Application.DoEvents()
 
-        If IsExistSearchTree(">" & sSearchWord) Then
+        If IsExistSearchTree(STR_TREEPAUSE & sSearchWord) Then
             Exit Sub
         End If
 
         If SearchJKKatei(2) > 0 Then
-            AddSearchTree(">" & sSearchWord)
+            AddSearchTree(STR_TREEPAUSE & sSearchWord)
         Else
             RollbackSQLHistory()
         End If
@@ -362,12 +362,12 @@ Partial Public Class frmMain
         ActiveControl = txtDummy 'コントロールからフォーカスをはずす
         Application.DoEvents()
 
-        If IsExistSearchTree(">" & sSearchWord) Then
+        If IsExistSearchTree(STR_TREEPAUSE & sSearchWord) Then
             Exit Sub
         End If
 
         If SearchJKKatei(3) > 0 Then
-            AddSearchTree(">" & sSearchWord)
+            AddSearchTree(STR_TREEPAUSE & sSearchWord)
         Else
             RollbackSQLHistory()
         End If
@@ -427,12 +427,12 @@ Partial Public Class frmMain
         ActiveControl = txtDummy 'コントロールからフォーカスをはずす
         Application.DoEvents()
 
-        If IsExistSearchTree(">" & sSearchWord) Then
+        If IsExistSearchTree(STR_TREEPAUSE & sSearchWord) Then
             Exit Sub
         End If
 
         If SearchJKShiken(1) > 0 Then
-            AddSearchTree(">" & sSearchWord)
+            AddSearchTree(STR_TREEPAUSE & sSearchWord)
         Else
             RollbackSQLHistory()
         End If
@@ -447,12 +447,12 @@ Partial Public Class frmMain
         ActiveControl = txtDummy 'コントロールからフォーカスをはずす
         Application.DoEvents()
 
-        If IsExistSearchTree(">" & sSearchWord) Then
+        If IsExistSearchTree(STR_TREEPAUSE & sSearchWord) Then
             Exit Sub
         End If
 
         If SearchJKShiken(2) > 0 Then
-            AddSearchTree(">" & sSearchWord)
+            AddSearchTree(STR_TREEPAUSE & sSearchWord)
         Else
             RollbackSQLHistory()
         End If
@@ -511,12 +511,12 @@ Partial Public Class frmMain
         ActiveControl = txtDummy 'コントロールからフォーカスをはずす
         Application.DoEvents()
 
-        If IsExistSearchTree(">" & sSearchWord) Then
+        If IsExistSearchTree(STR_TREEPAUSE & sSearchWord) Then
             Exit Sub
         End If
 
         If SearchJKMemo(True) > 0 Then
-            AddSearchTree(">" & sSearchWord)
+            AddSearchTree(STR_TREEPAUSE & sSearchWord)
         Else
             RollbackSQLHistory()
         End If
@@ -530,12 +530,12 @@ Partial Public Class frmMain
         ActiveControl = txtDummy 'コントロールからフォーカスをはずす
         Application.DoEvents()
 
-        If IsExistSearchTree(">" & sSearchWord) Then
+        If IsExistSearchTree(STR_TREEPAUSE & sSearchWord) Then
             Exit Sub
         End If
 
         If SearchJKMemo(False) > 0 Then
-            AddSearchTree(">" & sSearchWord)
+            AddSearchTree(STR_TREEPAUSE & sSearchWord)
         Else
             RollbackSQLHistory()
         End If

@@ -499,7 +499,7 @@ Exception:
     ''' The same images are used as for the panel hover, so the hover look stays the same whether
     ''' the pointer is over the panel or over the button.
     ''' </summary>
-    Private Sub btnPreviewClose_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPreviewControl.MouseEnter
+    Private Sub btnPreviewControl_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPreviewControl.MouseEnter
 		If MenuEPreview.Checked = True Then
 			btnPreviewControl.ImageIndex = 1
 		Else
@@ -507,7 +507,7 @@ Exception:
 		End If
 	End Sub
 	
-	Private Sub btnPreviewClose_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPreviewControl.MouseLeave
+	Private Sub btnPreviewControl_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPreviewControl.MouseLeave
 		If MenuEPreview.Checked = True Then
 			btnPreviewControl.ImageIndex = 0
 		Else

@@ -57,15 +57,13 @@ Partial Public Class frmMain
                 Case Windows.Forms.MouseButtons.Right
 
                     ' Right-clicking outside any row disables every menu item. On a row, items are
-                    ' enabled only when pb_typSubject.sDataDir is non-empty. The Boolean goes
-                    ' through CStr and back to Boolean under Option Strict Off, so the result is
-                    ' just that comparison.
+                    ' enabled only when pb_typSubject.sDataDir is non-empty.
                     If -1 = CInt(pv_sDropDownRow) Then
                         bTorF = False
 
                     Else
                         '#### 演習時限定機能 ####
-                        bTorF = Trim(CStr(pb_typSubject.sDataDir <> ""))
+                        bTorF = pb_typSubject.sDataDir <> ""
                         '#### 演習時限定機能 ####
 
                         With grdResult
@@ -145,7 +143,7 @@ Partial Public Class frmMain
             'チェックボックスかつ更新でのみチェックマーク設定
             If 0 = c Then
                 '#### 演習時限定機能 ####
-                If Trim(CStr(pb_typSubject.sDataDir <> "")) Then
+                If pb_typSubject.sDataDir <> "" Then
                     grdResult(r, 0) = Not grdResult(r, 0)
                 Else
                     ' Without a data directory a click clears the check instead of toggling it, so
@@ -726,7 +724,7 @@ Partial Public Class frmMain
                 sTmpInfo(i) = GetStringFromDataGrid(grdResult, iRow, i)
             Next
             '    JK は　静的に…
-            If Trim(CStr(pv_sNowJK)) = "" Then
+            If Trim(pv_sNowJK) = "" Then
                 ' Column 14 always takes the current JK value instead of the grid's. A blank or
                 ' Nothing value is stored as one space. This needs pb_sMappingNameTbl2 to reach
                 ' index 14.
@@ -825,8 +823,8 @@ Partial Public Class frmMain
             If dt.Rows(iRow).Item(LBound(pb_sMappingNameTbl2)) = True Then
                 '全ての列を取りここで配列に格納...
                 For iCol = LBound(pb_sMakeTestData, 2) To UBound(pb_sMakeTestData, 2)  'テストトレイのコントロールに基づく
-                    ' Appending "" turns a DBNull value into an empty string before CStr.
-                    pb_sMakeTestData(iCnt, iCol) = CStr(dt.Rows(iRow).Item(iCol + 1) & "")
+                    ' Appending "" turns a DBNull value into an empty string.
+                    pb_sMakeTestData(iCnt, iCol) = dt.Rows(iRow).Item(iCol + 1) & ""
                 Next
 
                 'データカウンタを増やす

@@ -104,7 +104,7 @@ Partial Public Class frmMain
             With grdSearchTree
                 g = .CreateGraphics()
                 ' Every column is hidden first. Columns 0 through pb_iSearchTreeIndex are then
-                ' sized to their header text plus 5 pixels, so steps after the current one stay
+                ' sized to their header text plus APPEND_ITEMWIDTH pixels, so steps after the current one stay
                 ' hidden. Column styles are looked up by the name CStr(i), so their mapping names
                 ' must be "0", "1" and so on.
                 For i = LBound(pv_sSTColumn) To UBound(pv_sSTColumn)
@@ -118,7 +118,7 @@ Partial Public Class frmMain
                         sze = g.MeasureString _
                              (head1, .HeaderFont)
                         .TableStyles(0).GridColumnStyles(CStr(i)).Width = _
-                            sze.Width + 5
+                            sze.Width + APPEND_ITEMWIDTH
                     End If
                 Next
                 g.Dispose()

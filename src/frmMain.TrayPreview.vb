@@ -24,7 +24,7 @@ Partial Public Class frmMain
 	'------------------------------------------------------------------------------
 	Private Function CheckDoubleBooking(ByVal sFileID As String, ByVal sMondaiID As String) As Boolean
 		Dim ds As DataSet = grdWel.DataSource
-		Dim tbl As DataTable = ds.Tables(CType(grdWel.DataMember, String))
+		Dim tbl As DataTable = ds.Tables(grdWel.DataMember)
 		Dim i As Integer
 		'初期化
 		CheckDoubleBooking = False
@@ -129,7 +129,7 @@ Partial Public Class frmMain
 					Else
 						' The menu items are enabled only when the subject has a data directory
 						' set.
-						bEnb = Trim(CStr(pb_typSubject.sDataDir <> "")) '7-4 add 2008/07/05
+						bEnb = pb_typSubject.sDataDir <> "" '7-4 add 2008/07/05
 						With grdWel
 							.UnSelect(iPresentRow)	'add 2007/06/11
 							.CurrentRowIndex = pv_iWelMouseDownRow
@@ -205,7 +205,7 @@ Partial Public Class frmMain
 						'選択チェック処理 23 add 2005/08/04
 						If (0 = nowCol) Then
 							'出題トレイのチェックフォーカス処理
-							If Trim(CStr(pb_typSubject.sDataDir <> "")) Then	'7-4 add 2008/07/05
+							If pb_typSubject.sDataDir <> "" Then	'7-4 add 2008/07/05
 								grdWel(nowRow, 0) = Not grdWel(nowRow, 0)	'7-4 add 2008/07/05
 							Else	'7-4 add 2008/07/05
 								grdWel(nowRow, 0) = False
@@ -388,7 +388,7 @@ Partial Public Class frmMain
 		Dim dt As DataTable
 		Dim i As Integer
 
-		ds = New DataSet(CType("データセット２", String))
+		ds = New DataSet("データセット２")
 
 		If GetRecordsCount(grdWel) < 1 Then Exit Sub
 
@@ -401,7 +401,7 @@ Partial Public Class frmMain
 			PlaySound("Click4.wav")
 
 			If MsgBox("トレイにある問題を削除しますか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "確認") = MsgBoxResult.Yes Then
-				dt = ds.Tables.Add(CType("t_Wel", String))
+				dt = ds.Tables.Add("t_Wel")
 
 				'列追加
 				For i = LBound(pb_sMappingNameTbl2) To UBound(pb_sMappingNameTbl2)
@@ -409,9 +409,9 @@ Partial Public Class frmMain
 					' Boolean for the tick and every other column is String.
 					If 0 = i Then
 						'マルチセレクト用列作成
-						dt.Columns.Add(CType(pb_sMappingNameTbl2(i), String), System.Type.GetType("System.Boolean"))
+						dt.Columns.Add(pb_sMappingNameTbl2(i), System.Type.GetType("System.Boolean"))
 					Else
-						dt.Columns.Add(CType(pb_sMappingNameTbl2(i), String), System.Type.GetType("System.String"))
+						dt.Columns.Add(pb_sMappingNameTbl2(i), System.Type.GetType("System.String"))
 					End If
 				Next
 
