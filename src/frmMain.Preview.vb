@@ -197,7 +197,7 @@ Partial Public Class frmMain
 		Exit Sub
 		
 Exception: 
-        MessageBox.Show("frmMain:ShowCurrentPreview：" & Err.Number & Chr(13) & Chr(10) & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        MessageBox.Show("frmMain:ShowCurrentPreview：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 	End Sub
 
 #End Region
@@ -316,7 +316,7 @@ Exception:
 
 Exception: 
         cnDB.Close()
-        MessageBox.Show("frmMain:txtMemo_LostFocus：" & Err.Number & Chr(13) & Chr(10) & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        MessageBox.Show("frmMain:txtMemo_LostFocus：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 	End Sub
 	
 	'********************************************************************************************************
@@ -385,7 +385,7 @@ Exception:
 		
 Exception: 
         cnDB.Close()
-        MessageBox.Show("frmMain:txtKaniHyouji_LostFocus：" & Err.Number & Chr(13) & Chr(10) & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        MessageBox.Show("frmMain:txtKaniHyouji_LostFocus：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 	End Sub
 	
 	'********************************************************************************************************
@@ -454,7 +454,7 @@ Exception:
 		
 Exception: 
         cnDB.Close()
-        MessageBox.Show("frmMain:txtBikou_LostFocus：" & Err.Number & Chr(13) & Chr(10) & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        MessageBox.Show("frmMain:txtBikou_LostFocus：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 	End Sub
 		
 	Private Sub txtKaniHyouji_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtKaniHyouji.DoubleClick
@@ -545,7 +545,7 @@ Exception:
         Try
 
         Catch ex As Exception
-            MessageBox.Show("frmMain:ControlGridArea：" & Err.Number & Chr(13) & Chr(10) & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("frmMain:ControlGridArea：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
