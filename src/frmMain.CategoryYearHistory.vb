@@ -574,11 +574,8 @@ Partial Public Class frmMain
         Dim iChildNode As Integer
         Dim iNextChild As Integer
         Dim iPreviousParent As Integer
-        Dim iPreviousChild As Integer
-        Dim dateDate As HistoryIndex
         Dim sMsg As String
         Dim stHistoryIndex() As HistoryIndex
-        Dim sWork() As String
         Dim sErrMsg As String
         Dim sWk As String
 
@@ -840,7 +837,7 @@ Partial Public Class frmMain
     ByVal dDate As Date, ByVal sSetName As String) As HistoryIndex
         Dim aryItems(3) As String
         Dim iCnt As Integer
-        Dim iStart, iFinish, iLast As Integer
+        Dim iStart, iLast As Integer
         Dim stHis As HistoryIndex
 
         Try
@@ -878,9 +875,6 @@ Partial Public Class frmMain
 
     Private Sub tvHistory_MouseDown(ByVal sender As Object, _
         ByVal e As System.Windows.Forms.MouseEventArgs) Handles tvHistory.MouseDown
-        Dim iCnt As Integer
-        Dim iLength As Integer
-        Dim sNode, sWk As String
 
         Try
             ' The node under the mouse is stored before any click, double-click or menu handler

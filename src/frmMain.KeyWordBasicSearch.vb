@@ -112,7 +112,6 @@ Partial Public Class frmMain
         Dim oDS As New System.Data.DataSet("DS_RESULT")
         Dim oDA As OleDbDataAdapter
         Dim oDT As System.Data.DataTable
-        Dim sErrMsg As String
         Dim sSql As String
 
         Try
@@ -146,7 +145,6 @@ Partial Public Class frmMain
         Dim oDA As OleDbDataAdapter
         Dim oDT As System.Data.DataTable
         Dim oDR As System.Data.DataRow
-        Dim iID As Integer
         Dim iTblRow As Integer
         Dim iTblCnt As Integer
         Dim sSql As String

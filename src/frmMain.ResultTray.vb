@@ -27,8 +27,6 @@ Partial Public Class frmMain
     Private Sub grdResult_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grdResult.MouseDown
 
         Dim ht As DataGrid.HitTestInfo  'マウスの位置が表の中でどこなのか
-        Dim iRow As Integer
-        Dim iCol As Integer
         Dim iCurrent As Integer
         Dim bTorF As Boolean
 
@@ -173,7 +171,6 @@ Partial Public Class frmMain
     '/*==========================================================================*/
     Private Sub grdResult_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grdResult.MouseMove
 
-        Dim grd As DataGrid
 
         Try
 
