@@ -636,8 +636,6 @@ Partial Public Class frmMain
             Next
 
         Catch excp As Exception
-            ' Err.Number and Err.Description still describe the caught exception here, so the
-            ' message reports the same failure.
             MessageBox.Show("frmMain:SetHistoryTree：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

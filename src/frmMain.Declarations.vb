@@ -10,10 +10,6 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
 #Region "コンポーネント"
-    ''' <summary>
-    ''' WithEvents is what lets Handles clauses attach to these fields. Removing it from a field
-    ''' named in some Handles clause stops that handler from compiling.
-    ''' </summary>
     Friend WithEvents MenuItem31 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem18 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuTOption As System.Windows.Forms.MenuItem
@@ -69,18 +65,10 @@ Partial Public Class frmMain
     Friend WithEvents lblMdsiBunrui4 As System.Windows.Forms.Label
     Friend WithEvents lblMemo As System.Windows.Forms.Label
 
-    ''' <summary>
-    ''' Components added to this container are disposed with it when the form is disposed. A
-    ''' component created in code without being added here needs its own Dispose.
-    ''' </summary>
     Private components As System.ComponentModel.IContainer
 #End Region
 
 #Region "constant Area"
-    ''' <summary>
-    ''' Both flags are constants, so turning the messages on needs a rebuild. With False, any code
-    ''' placed under an If on them is skipped.
-    ''' </summary>
     Private Const DEBUG_INITSETUP As Boolean = False    '初期設定のメッセージを出すかどうか
     Private Const DEBUG_SUCCEEDDB As Boolean = False    '更新を行ったDB名をメッセージに出すかどうか
 

@@ -279,7 +279,6 @@ Partial Public Class frmMain
 
             System.Windows.Forms.Cursor.Current = oCursor
 
-            ' Err.Number and Err.Description are filled in from the caught exception.
             System.Windows.Forms.MessageBox.Show("frmMain:OpenFileDOCAll：" & Err.Number & vbCrLf & Err.Description, "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
             GoTo EndProc
 

@@ -16,11 +16,6 @@ Partial Public Class frmMain
 
 #Region " Windows フォーム デザイナで生成されたコード "
 
-    ''' <summary>
-    ''' These fields are declared WithEvents so that Handles clauses attach to whatever control is
-    ''' assigned to them. Assigning a new instance moves the handlers to it and detaches them from
-    ''' the old one.
-    ''' </summary>
     Friend WithEvents cmbJKDaibunrui As System.Windows.Forms.ComboBox
     Friend WithEvents MenuFOpenPDF As System.Windows.Forms.MenuItem
     Friend WithEvents MenuFOpenWord As System.Windows.Forms.MenuItem
@@ -37,11 +32,6 @@ Partial Public Class frmMain
     Friend WithEvents MenuHTut As System.Windows.Forms.MenuItem
     Friend WithEvents MenuHPDFManual As System.Windows.Forms.MenuItem
     Friend WithEvents MenuTHistoryExp As System.Windows.Forms.MenuItem
-    ''' <summary>
-    ''' System.Timers.Timer raises Elapsed on a thread-pool thread unless SynchronizingObject is set
-    ''' to a control. Handlers that touch controls therefore rely on that setting or must marshal
-    ''' through Invoke.
-    ''' </summary>
     Friend WithEvents Timer1 As System.Timers.Timer
     Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
     Friend WithEvents txtBunrui1 As System.Windows.Forms.TextBox
@@ -54,10 +44,6 @@ Partial Public Class frmMain
     Friend WithEvents Panel6 As System.Windows.Forms.Panel
     Friend WithEvents PictureBox5 As System.Windows.Forms.PictureBox
     Friend WithEvents tvHistory As System.Windows.Forms.TreeView
-    ''' <summary>
-    ''' ContextMenu and MainMenu take the older MenuItem class, so items added to them must be
-    ''' MenuItem rather than ToolStripMenuItem.
-    ''' </summary>
     Friend WithEvents ContextMenu_Result As System.Windows.Forms.ContextMenu
     Friend WithEvents conMenuResult_TrayIn As System.Windows.Forms.MenuItem
     Friend WithEvents conMenuResult_CheckOn As System.Windows.Forms.MenuItem
