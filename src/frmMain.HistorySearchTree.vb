@@ -153,7 +153,7 @@ Partial Public Class frmMain
             sFullPath = pv_sTvFullPath
 
             ' Counts separators: no backslash gives 0 (date), one gives 1 (name), two or more give
-            ' 2 (slip).
+            ' 2 (question).
             If sFullPath.IndexOf("\") <> -1 Then
                 Dim sTemp As String
                 ' Mid is 1-based and IndexOf 0-based, so +2 starts just past the first backslash;
@@ -210,7 +210,7 @@ Partial Public Class frmMain
 
 
     ''' <summary>
-    ''' Removes name nodes with no slip children, then date roots left with no non-empty name node.
+    ''' Removes name nodes with no question children, then date roots left with no non-empty name node.
     ''' </summary>
     Private Sub TreeViewReset()
 
@@ -250,7 +250,7 @@ Partial Public Class frmMain
         Dim tvn() As TreeNode
         Dim numTvn, k As Integer
         Dim tvn1, tvn2 As TreeNode
-        Dim sDay, strRet, sFulPath, sSetName, sSlipNO As String
+        Dim sDay, strRet, sFulPath, sSetName, sFileNo As String
         Try
             Dim sMsg As String
             If MsgBoxResult.Cancel = MsgBox("指定した履歴を削除してよろしいですか？", MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, "確認") Then
@@ -284,14 +284,14 @@ Partial Public Class frmMain
                     For Each tvn2 In tvn1.Nodes
                         numTvn = numTvn + 1
                         sFulPath = tvn2.FullPath
-                        sSlipNO = GetNodeItem(sFulPath, 2)
-                        ' Takes 7 characters starting 13 from the end of the slip-level label; a
+                        sFileNo = GetNodeItem(sFulPath, 2)
+                        ' Takes 7 characters starting 13 from the end of the question-level label; a
                         ' 20-character label gives Substring(7, 7), characters 8 to 14. A label
                         ' shorter than 13 characters throws and ends the whole deletion in the
                         ' outer handler.
-                        sSlipNO = sSlipNO.Substring(Len(sSlipNO) - 13, 7)
+                        sFileNo = sFileNo.Substring(Len(sFileNo) - 13, 7)
                         sSetName = GetNodeItem(sFulPath, 1)
-                        strRet = DeleteTestLogIndex(sDay, sSlipNO, sSetName, sMsg)
+                        strRet = DeleteTestLogIndex(sDay, sFileNo, sSetName, sMsg)
 
                         ' Exits before any node of the current group is removed from the tree,
                         ' even though earlier entries in the group were already passed to
@@ -311,15 +311,15 @@ Partial Public Class frmMain
                     Next
                 Next
             ElseIf iLevel = 1 Then
-                '製品名、機械名(trvid=1)選択時
+                'セット名(trvid=1)選択時
                 numTvn = -1
                 For Each tvn2 In pv_TvnSelectedNode.Nodes
                     numTvn = numTvn + 1
                     sFulPath = tvn2.FullPath
-                    sSlipNO = GetNodeItem(sFulPath, 2)
-                    sSlipNO = sSlipNO.Substring(Len(sSlipNO) - 13, 7)
+                    sFileNo = GetNodeItem(sFulPath, 2)
+                    sFileNo = sFileNo.Substring(Len(sFileNo) - 13, 7)
                     sSetName = GetNodeItem(sFulPath, 1)
-                    strRet = DeleteTestLogIndex(sDay, sSlipNO, sSetName, sMsg)
+                    strRet = DeleteTestLogIndex(sDay, sFileNo, sSetName, sMsg)
 
                     If strRet <> "" Then
                         MsgBox("履歴の削除に失敗しました", MsgBoxStyle.Exclamation, "エラー")
@@ -333,11 +333,11 @@ Partial Public Class frmMain
                     tvn(k).Remove()
                 Next
             ElseIf iLevel = 2 Then
-                '伝票番号(trvid=2)選択時
-                sSlipNO = GetNodeItem(sFulPath, 2)
-                sSlipNO = sSlipNO.Substring(Len(sSlipNO) - 13, 7)
+                '問題(trvid=2)選択時
+                sFileNo = GetNodeItem(sFulPath, 2)
+                sFileNo = sFileNo.Substring(Len(sFileNo) - 13, 7)
                 sSetName = GetNodeItem(sFulPath, 1)
-                strRet = DeleteTestLogIndex(sDay, sSlipNO, sSetName, sMsg)
+                strRet = DeleteTestLogIndex(sDay, sFileNo, sSetName, sMsg)
 
                 If strRet <> "" Then
                     MsgBox("履歴の削除に失敗しました", MsgBoxStyle.Exclamation, "エラー")
