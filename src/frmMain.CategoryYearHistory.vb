@@ -39,8 +39,8 @@ Partial Public Class frmMain
 								sWord(0) = CStr(lboxJKDaibunrui.SelectedItem)
 								
 								' With the checkbox on, the tree label is wrapped as STR_TREENOT &
-								' word & STR_TREENOTEND. bNot is also passed on so the condition itself is
-								' built as an exclusion.
+								' word & STR_TREENOTEND. bNot is also passed on so the condition
+								' itself is built as an exclusion.
 								If bNot Then
 									'/記号あり
 									sEx = STR_TREENOT & sWord(0) & STR_TREENOTEND
@@ -413,8 +413,8 @@ Partial Public Class frmMain
         sNendoWork(1) = False
         sNendoWork(0) = False
 
-        ' bNot is reused here as an "all unchecked" flag, and below it is set again to mean "no year
-        ' written yet", so the first year gets no leading comma.
+        ' bNot is reused here as an "all unchecked" flag, and below it is set again to mean
+        ' "no year written yet", so the first year gets no leading comma.
         bNot = True
 
         '何も選択されていない場合戻る

@@ -210,7 +210,8 @@ Partial Public Class frmMain
 
 
     ''' <summary>
-    ''' Removes name nodes with no question children, then date roots left with no non-empty name node.
+    ''' Removes name nodes with no question children, then date roots left with no non-empty name
+    ''' node.
     ''' </summary>
     Private Sub TreeViewReset()
 
@@ -285,8 +286,8 @@ Partial Public Class frmMain
                         numTvn = numTvn + 1
                         sFulPath = tvn2.FullPath
                         sFileNo = GetNodeItem(sFulPath, 2)
-                        ' Takes 7 characters starting 13 from the end of the question-level label; a
-                        ' 20-character label gives Substring(7, 7), characters 8 to 14. A label
+                        ' Takes 7 characters starting 13 from the end of the question-level label;
+                        ' a 20-character label gives Substring(7, 7), characters 8 to 14. A label
                         ' shorter than 13 characters throws and ends the whole deletion in the
                         ' outer handler.
                         sFileNo = sFileNo.Substring(Len(sFileNo) - 13, 7)
@@ -418,7 +419,7 @@ Partial Public Class frmMain
 
             .SetDataBinding(dsSearchTree, "T_SrchTree")
             '行の無いグリッドがフォーカスを受けると Mono の DataGrid が 0 行目を編集しようとして落ちるので、新規行を許さない
-            CType(CType(.BindingContext(dsSearchTree, "T_SrchTree"), CurrencyManager).List, DataView).AllowNew = False
+            GetGridView(grdSearchTree).AllowNew = False
         End With
 
         With dtbSearchTree

@@ -285,7 +285,7 @@ Exception:
         Select Case pv_iActiveGrid
             Case 0
                 '並べ替えた表示の行をテーブルの行番号にする
-                iRow = dtGrid1.Rows.IndexOf(CType(CType(grdResult.BindingContext(grdResult.DataSource, grdResult.DataMember), CurrencyManager).List, DataView)(iRow).Row)
+                iRow = dtGrid1.Rows.IndexOf(GetGridView(grdResult)(iRow).Row)
                 dtGrid1.Rows(iRow).Item(3) = Replace(strWork, "''", "'")
                 ' 母グリッドデータ更新
                 For i = 0 To dtGrid2.Rows.Count - 1

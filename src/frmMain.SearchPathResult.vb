@@ -104,9 +104,9 @@ Partial Public Class frmMain
             With grdSearchTree
                 g = .CreateGraphics()
                 ' Every column is hidden first. Columns 0 through pb_iSearchTreeIndex are then
-                ' sized to their header text plus APPEND_ITEMWIDTH pixels, so steps after the current one stay
-                ' hidden. Column styles are looked up by the name CStr(i), so their mapping names
-                ' must be "0", "1" and so on.
+                ' sized to their header text plus APPEND_ITEMWIDTH pixels, so steps after the
+                ' current one stay hidden. Column styles are looked up by the name CStr(i), so
+                ' their mapping names must be "0", "1" and so on.
                 For i = LBound(pv_sSTColumn) To UBound(pv_sSTColumn)
                     .TableStyles(0).GridColumnStyles(CStr(i)).Width = 0
                 Next

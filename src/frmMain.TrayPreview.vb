@@ -330,7 +330,7 @@ Partial Public Class frmMain
 			pv_grdPrevDataBef = Nothing
 			pv_iPrevRowBef = 0
 			'空のトレイがフォーカスを受けても Mono の DataGrid が 0 行目を編集しないよう、新規行を許さない (InitSearchTree と同じ)
-			If Not grdWel.DataSource Is Nothing Then CType(CType(grdWel.BindingContext(grdWel.DataSource, grdWel.DataMember), CurrencyManager).List, DataView).AllowNew = False
+			If Not grdWel.DataSource Is Nothing Then GetGridView(grdWel).AllowNew = False
 		Catch ex As Exception
 			MessageBox.Show("frmMain:grdWel_DataSourceChanged：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 		End Try

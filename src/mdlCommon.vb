@@ -275,9 +275,14 @@ Public Module mdlCommon
         Return CType(grdData.DataSource, DataSet).Tables(grdData.DataMember).Rows.Count
     End Function
 
+    'グリッドが表示に使うビュー (並べ替えはこのビューに掛かる)
+    Public Function GetGridView(ByRef grdData As DataGrid) As DataView
+        Return CType(CType(grdData.BindingContext(grdData.DataSource, grdData.DataMember), CurrencyManager).List, DataView)
+    End Function
+
     Public Function GetStringFromDataGrid(ByRef grdData As DataGrid, ByVal iRow As Integer, ByVal iCol As Integer) As String
         'グリッドが並べ替えた表示の順 (グリッドのビュー) で読む
-        Return CType(CType(grdData.BindingContext(grdData.DataSource, grdData.DataMember), CurrencyManager).List, DataView)(iRow)(iCol) & ""
+        Return GetGridView(grdData)(iRow)(iCol) & ""
     End Function
 
     '2 行の 0～iLastCol 列を入れ替える
