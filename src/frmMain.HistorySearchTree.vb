@@ -37,6 +37,13 @@ Partial Public Class frmMain
     End Sub
     Private Sub tvHistory_BeforeLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles tvHistory.BeforeLabelEdit
 
+        ' 名前を変更するのはセット名のノードだけ (Mono は MouseDown のイベントより前に、強調された
+        ' ノードの編集を始めるので、前のクリックで残った LabelEdit を日付・問題でもここで止める)
+        If e.Node.Level <> 1 Then
+            e.CancelEdit = True
+            Exit Sub
+        End If
+
         ' For an empty label the previously stored node is kept and used by AfterLabelEdit.
         If Not e.Node.Text = "" Then
             pv_TvnBeforeEditNode = e.Node

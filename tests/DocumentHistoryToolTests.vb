@@ -117,7 +117,7 @@ Public Class DocumentHistoryToolTests
     End Sub
 
     <Fact>
-    Public Sub History_RenameSetRefusesSameAndBlankNames()
+    Public Sub History_RenameOnlySetsAndRefusesSameAndBlankNames()
         Run(Sub(frm)
                 frm.tvHistory.ExpandAll()
                 Dim node As TreeNode = frm.tvHistory.Nodes(0).Nodes(0)
@@ -138,6 +138,14 @@ Public Class DocumentHistoryToolTests
                 Assert.Single(Messages)
                 Assert.Equal("期末テスト", frm.tvHistory.Nodes(0).Nodes(0).Text)
                 Assert.Equal(2, GetDataTable("SELECT * FROM TestLogIndex WHERE SetName='期末テスト'").Rows.Count)
+                ' セット 2 をクリックして削除し、その位置に来た日付を 1 回クリックしても編集は始まらない
+                Dim pt As Drawing.Point = frm.tvHistory.Nodes(0).Nodes(1).Bounds.Location + New Drawing.Size(2, 2)
+                For i As Integer = 1 To 2
+                    CallPrivate(frm.tvHistory, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, pt.X, pt.Y, 0))
+                    CallPrivate(frm.tvHistory, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, pt.X, pt.Y, 0))
+                    If i = 1 Then frm.conMenuTrVw_DeleteNode.PerformClick()
+                Next
+                Assert.False(frm.tvHistory.GetNodeAt(pt).IsEditing)
             End Sub, TrayPreviewTests.Data)
     End Sub
 
